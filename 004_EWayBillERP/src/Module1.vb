@@ -100,7 +100,7 @@ Public Module Module1
             If SoftwareType = "ERP" Then
                 If TrType = "Generate" Then
                     Dim response As String = ""
-                    con = "Data Source=" & SqlServerName & "" & "Initial Catalog=" & ComnyCode & "" & "Persist Security Info=True;User ID=sa;Password=YOUR_PASSWORD"
+                    con = "Data Source=" & SqlServerName & ";" & "Initial Catalog=" & ComnyCode & ";" & "Persist Security Info=True;User ID=sa;Password=YOUR_PASSWORD"
                     Dim Bills As New List(Of BillList)
                     Dim objJsonRoot As New EWayBillJSONTags()
                     Dim Items As New List(Of itemlist)
@@ -435,7 +435,7 @@ FROM    tblEwayBill where InvID =" & InvId & ""
             Else
                 If TrType = "Generate" Then
                     Dim response As String = ""
-                    con = "Data Source=" & SqlServerName & "" & "Initial Catalog=" & ComnyCode & "" & "Persist Security Info=True;User ID=sa;Password=YOUR_PASSWORD"
+                    con = "Data Source=" & SqlServerName & ";" & "Initial Catalog=" & ComnyCode & ";" & "Persist Security Info=True;User ID=sa;Password=YOUR_PASSWORD"
                     Dim Bills As New List(Of BillList)
                     Dim objJsonRoot As New EWayBillJSONTags()
                     Dim Items As New List(Of itemlist)
