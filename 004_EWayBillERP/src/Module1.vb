@@ -189,7 +189,7 @@ FROM    tblEwayBill where InvID =" & InvId & ""
                             Catch ex As Exception
                             End Try
                             Try
-                                toPlace = dt.Rows(a)("toPlace")
+                                toPlace = dt.Rows(a)("Placeofconsignee")
                             Catch ex As Exception
                             End Try
                             Try
@@ -232,6 +232,7 @@ FROM    tblEwayBill where InvID =" & InvId & ""
                             End Try
                             Try
                                 vehicleType = dt.Rows(a)("vehicleType")
+                                transMode = dt.Rows(a)("transMode")
                             Catch ex As Exception
                             End Try
                         Next
@@ -516,11 +517,11 @@ FROM    tblEwayBill where InvID =" & InvId & ""
                             Catch ex As Exception
                             End Try
                             Try
-                                toPlace = dt.Rows(a)("toPlace")
+                                toPlace = dt.Rows(a)("Placeofconsignee")
                             Catch ex As Exception
                             End Try
                             Try
-                                toPincode = dt.Rows(a)("toPincode")
+                                toPincode = dt.Rows(a)("Pincodeoftheconsignee")
                             Catch ex As Exception
                             End Try
                             Try
@@ -557,6 +558,7 @@ FROM    tblEwayBill where InvID =" & InvId & ""
                             End Try
                             Try
                                 vehicleType = dt.Rows(a)("vehicleType")
+                                transMode = dt.Rows(a)("transMode")
                             Catch ex As Exception
                             End Try
                         Next

@@ -3,7 +3,7 @@
 //   http://127.0.0.1:5080/ewaybill   the e-way bill service (EwayBill.cs)
 //   http://127.0.0.1:5080/api/       the messaging service (Messaging.cs)
 //   http://127.0.0.1:5080/userdata/  the file host's web side: DATA_DIR/userdata, where the FTP stand-in writes
-//   http://127.0.0.1:5081/           WhatsApp Web (WhatsAppWeb.cs implements MapWhatsAppWeb; till then 5081 serves nothing)
+//   http://127.0.0.1:5081/           WhatsApp Web (WhatsAppWeb.cs implements MapWhatsAppWeb)
 using Microsoft.Extensions.FileProviders;
 
 var dataDir = Path.GetFullPath(args[0]);
