@@ -51,7 +51,7 @@ namespace MessagingApp
         {
             // API mode cannot stay on without an InstanceId. Setting Checked to false here raises
             // CheckedChanged again, and that nested call runs with the toggle already off.
-            if (string.IsNullOrEmpty(InstanceId))
+            if (tglApiMode.Checked && string.IsNullOrEmpty(InstanceId))
             {
                 tglApiMode.Checked = false;
                 ShowMessageBox("Warning", "Please check if the API is updated in the specific software. Otherwise, the messages will not be sent.", MessageBoxIcon.Error);

@@ -28,6 +28,55 @@ namespace MessagingApp
 {
     public partial class frmMessage : Form
     {
+        // Company server, database and messaging-service instance, from the command line.
+        private string SqlServerName;
+        private string CompanyCode;
+        private string InstanceId;
+
+        private IWebDriver driver;
+        private int Statusrows;
+        private int PendingCount;
+        private int SuccessCount;
+        private string SendedMessage;
+        private string selectedFilePath;
+        private TimeSpan remainingTime;
+        private System.Windows.Forms.Timer timer;
+        private ToolTip toolTip1;
+        private List<clsMessageHistory> messageHistories = new List<clsMessageHistory>();
+        private readonly string jsonFilePath = Path.Combine(Application.StartupPath, "MessageHistory", "MessageHistory.json");
+
+        public frmMessage(string sqlServerName = "", string companyCode = "", string instanceId = "")
+        {
+            InitializeComponent();
+            SqlServerName = sqlServerName;
+            CompanyCode = companyCode;
+            InstanceId = instanceId;
+        }
+
+        private void frmMessage_Load(object sender, EventArgs e)
+        {
+            LoadMessageHistory();
+        }
+
+        /// <summary>
+        /// The mobile numbers of the contact list, without the grid's new row and empty cells.
+        /// </summary>
+        private string[] GetContactsFromDataGridView()
+        {
+            return dgvCustomers.Rows.Cast<DataGridViewRow>()
+                .Where(row => !row.IsNewRow && !string.IsNullOrEmpty(row.Cells[1].Value?.ToString()))
+                .Select(row => row.Cells[1].Value.ToString())
+                .ToArray();
+        }
+
+        /// <summary>
+        /// The message template with "&lt;Current Balance&gt;" replaced by the row's balance.
+        /// </summary>
+        private string GenerateMessage(string message, string currentBalance)
+        {
+            return message.Replace("<Current Balance>", currentBalance);
+        }
+
         /// <summary>
         /// Sends the message in one of two modes: the HTTP API when tglApiMode is checked, browser
         /// automation otherwise. In both modes results are written to dgvStatus by position, using

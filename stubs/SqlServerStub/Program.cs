@@ -62,8 +62,14 @@ class Tds(TcpClient client, string dir)
         return db;
     }
 
-    // ISNULL is a keyword in SQLite, so T-SQL's isnull(a, b) is run as ifnull(a, b).
-    public static string ToSqlite(string sql) => Regex.Replace(sql, @"\bisnull(?=\s*\()", "ifnull", RegexOptions.IgnoreCase);
+    // ISNULL is a keyword in SQLite, so T-SQL's isnull(a, b) is run as ifnull(a, b). Text columns a CREATE TABLE
+    // declares compare case-insensitively, as under SQL Server's default collation.
+    public static string ToSqlite(string sql)
+    {
+        sql = Regex.Replace(sql, @"\bisnull(?=\s*\()", "ifnull", RegexOptions.IgnoreCase);
+        if (!Regex.IsMatch(sql, @"\bcreate\s+table\b", RegexOptions.IgnoreCase)) return sql;
+        return Regex.Replace(sql, @"\b(n?(var)?char|n?text)\b(\s*\(\s*(\d+|max)\s*\))?", "$0 COLLATE NOCASE", RegexOptions.IgnoreCase);
+    }
 
     public void Serve()
     {
