@@ -82,7 +82,7 @@ Partial Public Class FrmSendWhatsApp
                             Else
                                 FileURL = ""
                             End If
-                            ApiResult = ClsNotificationApp_I.SendFileWithText(MobileNo, Message, FileURL, "", "")
+                            ApiResult = ClsNotificationApp_I.SendFileWithText(MobileNo, FileURL, Message, "", "")
                             If ApiResult = "" Then
                                 If InStr(ApiResult, "status:success", CompareMethod.Text) <= 0 Then
                                     Bulk_ERRORList = Bulk_ERRORList & "MobileNo. " & MobileNo & " | Api Error: " & ApiResult & vbNewLine

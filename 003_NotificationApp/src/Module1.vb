@@ -243,14 +243,14 @@ Module Module1
                 ElseIf Arg(0).ToUpper = "CONTACT" Then ' Sending Contact
                     ResultSt = ClsNotificationApp_I.SendContact(Arg(3), Arg(4), Arg(5), "", "")
                 ElseIf Arg(0).ToUpper = "LOCATION" Then ' Sending Location
-                    If Arg.Length < 9 Then '19-10-2022
+                    If Arg.Length < 10 Then '19-10-2022
                         ' Short argument lists are padded to an upper bound of 9 so Arg(9) can be
                         ' read. The padded entries are Nothing.
                         ReDim Preserve Arg(9)
                     End If
                     ResultSt = ClsNotificationApp_I.SendLocation(Arg(3), Arg(4), Arg(5), Arg(6), Arg(7), Arg(8), Arg(9), "", "")
                 ElseIf Arg(0).ToUpper = "QL" Then '05-03-2024 ' Sending Location_Button
-                    If Arg.Length < 9 Then '19-10-2022
+                    If Arg.Length < 10 Then '19-10-2022
                         ReDim Preserve Arg(9)
                     End If
                     ResultSt = ClsNotificationApp_I.SendLocation_Button(Arg(3), Arg(4), Arg(5), Arg(6), Arg(7), Arg(8), Arg(9), "", "", "", "", "", "", "", "")
@@ -447,7 +447,7 @@ Module Module1
     ''' keys the first pass did not see are dropped. Rows are appended to f_DrNew, and f_Dt itself
     ''' never gets rows here. f_MySubLastPos returns how far a nested call scanned.
     ''' </summary>
-    Public Sub ConvertJsonToDataTable(f_JSonSt As String, ByRef f_Dt As DataTable, ByRef f_DrNew() As DataRow, ByRef f_Sub_UpdatedColumnsSt As String, ByRef f_MySubLastPos As Integer, f_OnlyStructure As Boolean, Optional f_IsColumnsWithSubHeading As Boolean = False, Optional f_SubHeading As String = "")
+    Public Sub ConvertJsonToDataTable(f_JSonSt As String, ByRef f_Dt As DataTable, Optional ByRef f_DrNew() As DataRow = Nothing, Optional ByRef f_Sub_UpdatedColumnsSt As String = "", Optional ByRef f_MySubLastPos As Integer = 0, Optional f_OnlyStructure As Boolean = False, Optional f_IsColumnsWithSubHeading As Boolean = False, Optional f_SubHeading As String = "")
 
         Dim OpeningBrg As Integer = 0
         Dim ClosingBrg As Integer = 0
@@ -500,6 +500,7 @@ Module Module1
                         If f_JSonSt(Btans) = "]" Then
                             Btans += 1
                             LastComma = Btans + 1
+                            If Mid(f_JSonSt, Btans + 1, 1) = "}" Then ClosingBrg += 1
                         End If
                     Else
                         ' When sub-headings are on, the key that opens a nested object becomes a
