@@ -312,6 +312,7 @@ namespace MessagingApp
             this.button1.TabIndex = 7;
             this.button1.Text = "Connect WhatsApp";
             this.button1.UseVisualStyleBackColor = false;
+            this.button1.Click += new System.EventHandler(this.button1_Click);
             // 
             // btnDisconnect
             // 

@@ -87,7 +87,7 @@ namespace MessagingApp
         {
             if (tglApiMode.Checked)
             {
-                string baseApiUrl = "https://messaging-api.example/api/sendText?";
+                string baseApiUrl = Properties.Settings.Default.ApiUrl + "sendText?";
 
 
                 string[] contacts = GetContactsFromDataGridView();
@@ -501,7 +501,7 @@ namespace MessagingApp
             int r = Statusrows++;
             try
             {
-                string baseUrl = "https://web.whatsapp.com/send?phone=" + phoneNumber + "&text=" + Uri.EscapeDataString(message);
+                string baseUrl = Properties.Settings.Default.WhatsAppWebUrl + "send?phone=" + phoneNumber + "&text=" + Uri.EscapeDataString(message);
                 driver.Navigate().GoToUrl(baseUrl);
                 WebDriverWait wait = new WebDriverWait(driver, TimeSpan.FromSeconds(10));
                 try
@@ -689,6 +689,17 @@ namespace MessagingApp
                 MessageBox.Show("An unexpected error occurred: " + ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error);
                 return false;
             }
+        }
+
+        /// <summary>
+        /// Opens WhatsApp Web in Chrome for the QR scan; the send checks the login itself.
+        /// </summary>
+        private void button1_Click(object sender, EventArgs e)
+        {
+            driver = new ChromeDriver();
+            driver.Navigate().GoToUrl(Properties.Settings.Default.WhatsAppWebUrl);
+            button1.ForeColor = Color.Green;
+            button1.BorderColor = Color.Green;
         }
 
         private void btnDisconnect_Click(object sender, EventArgs e)

@@ -5,7 +5,7 @@
 //   /send?phone=P&text=T     the chat with P: div[contenteditable='true'] holding T (the draft), div[title='Attach'],
 //                            which reveals input[accept='image/*,video/mp4,video/3gpp,video/quicktime'] and
 //                            input[accept='*'], and span[data-icon='send'], shown while there is a draft or a chosen file.
-//                            A number not on WhatsApp shows "Phone number shared via url is invalid." instead.
+//                            A number not on WhatsApp shows the chat list with "Phone number shared via url is invalid.".
 //   clicking the send icon   POST /sent: the message {phone, message (the draft), file (the chosen file's name), fileSize}
 //                            goes to the account's messages in the store, kind "web", state "sent".
 // Numbers on WhatsApp: the account's contacts' ids and any 10 to 15 digit number, but those a run marked:
@@ -30,7 +30,8 @@ static class WhatsAppWeb
         storeFile = Path.Combine(dataDir, "whatsapp-web.json");
         if (File.Exists(storeFile)) notOnWhatsApp = JsonSerializer.Deserialize<List<string>>(File.ReadAllText(storeFile));
         app.MapGet("/", () => Page(null, null));
-        app.MapGet("/send", (HttpRequest request) => Page((string)request.Query["phone"] ?? "", (string)request.Query["text"] ?? ""));
+        // A leading "+" of the number comes as a space when the address leaves it unencoded.
+        app.MapGet("/send", (HttpRequest request) => Page(((string)request.Query["phone"] ?? "").Trim().TrimStart('+'), (string)request.Query["text"] ?? ""));
         app.MapPost("/sent", async (HttpRequest request) =>
         {
             var form = await request.ReadFormAsync();
@@ -70,10 +71,8 @@ static class WhatsAppWeb
         string body;
         if (account == null)
             body = "<meta http-equiv='refresh' content='2'><p>To use WhatsApp on your computer, link your phone (no account is linked).</p>";
-        else if (phone == null)
-            body = "<div contenteditable='true' class='box' title='Search or start new chat'></div>";
-        else if (!valid)
-            body = $"<p>{Invalid}</p>";
+        else if (phone == null || !valid)
+            body = "<div contenteditable='true' class='box' title='Search or start new chat'></div>" + (phone == null ? "" : $"<p>{Invalid}</p>");
         else
             body = $@"<h3>{WebUtility.HtmlEncode(phone)}</h3><div id='chat'></div><div id='menu' hidden></div><p id='preview'></p>
 <div class='bar'><div title='Attach' id='attach'>&#128206;</div>

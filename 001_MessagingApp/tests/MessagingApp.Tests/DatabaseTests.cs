@@ -11,7 +11,7 @@ namespace MessagingApp.Tests
     /// </summary>
     public class StandIns : IDisposable
     {
-        private readonly string dataDir = Path.Combine(Path.GetTempPath(), "madb" + Guid.NewGuid().ToString("N"));
+        public readonly string dataDir = Path.Combine(Path.GetTempPath(), "madb" + Guid.NewGuid().ToString("N"));
         private readonly string repo = AppDomain.CurrentDomain.BaseDirectory;
 
         private const string Rows = @"
