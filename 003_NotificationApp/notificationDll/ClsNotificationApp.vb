@@ -132,7 +132,7 @@ Public Class ClsNotificationApp
 
     ''' <summary>
     ''' For every selected row: the template filled as the bulk text loop fills it, sent with the first file, then the
-    ''' other files. With IsDynamicFiles each file row names the column holding the row's own file.
+    ''' other files. With IsDynamicFiles each file row names (as C or &lt;C&gt;) the column holding the row's own file.
     ''' </summary>
     Public Sub SendFile(Dt As DataTable, DtFiles As DataTable, PG As ProgressBar, Lbl As Label, Message As String, CountryCode As String, GapInSecond As Decimal, IsDynamicFiles As Boolean)
         BulkSend(Dt, PG, Lbl, "", GapInSecond,
@@ -198,7 +198,7 @@ Public Class ClsNotificationApp
     End Function
 
     Private Function RowFile(FileRow As DataRow, Dr As DataRow, IsDynamicFiles As Boolean) As String
-        If IsDynamicFiles Then Return Dr(FileRow("FileNameWithPath").ToString).ToString
+        If IsDynamicFiles Then Return Dr(Replace(Replace(FileRow("FileNameWithPath").ToString, "<", ""), ">", "")).ToString
         Return FileRow("FileNameWithPath").ToString
     End Function
 #End Region

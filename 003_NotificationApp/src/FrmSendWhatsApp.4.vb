@@ -486,7 +486,7 @@ Partial Public Class FrmSendWhatsApp
             Dgv_Inbox.Columns("DateStamp").DefaultCellStyle.Format = "dd-MM-yyyy hh:mm"
             Dgv_Inbox.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
             Dgv_Inbox.Columns("DateStamp").Width = 120
-            Dgv_Inbox.Columns("PHONE").Width = 120
+            Dgv_Inbox.Columns("Phone").Width = 120
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally

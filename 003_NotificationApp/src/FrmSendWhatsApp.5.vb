@@ -312,7 +312,7 @@ Partial Public Class FrmSendWhatsApp
                     Application.DoEvents()
                     Try
                         ApiResult = ClsNotificationApp_I.SendText(MobileNo, SendText, "", "")
-                        If ApiResult = "" AndAlso InStr(ApiResult, "status:success", CompareMethod.Text) <= 0 Then
+                        If ApiResult <> "" AndAlso InStr(ApiResult, "status:success", CompareMethod.Text) <= 0 Then
                             ErrorText &= "MobileNo. " & MobileNo & " | Api Error: " & ApiResult & vbNewLine
                         End If
                     Catch ex As Exception
@@ -416,7 +416,7 @@ Partial Public Class FrmSendWhatsApp
                                 End If
 
                                 ApiResult = ClsNotificationApp_I.SendFile(Dr("A").ToString, Dr("B").ToString)
-                                If ApiResult = "" And InStr(ApiResult, "status:success", CompareMethod.Text) <= 0 Then
+                                If ApiResult <> "" And InStr(ApiResult, "status:success", CompareMethod.Text) <= 0 Then
                                     ErrorText &= "MobileNo. " & Dr("A").ToString & " | Api Error: " & ApiResult & vbNewLine
                                 End If
                             Else

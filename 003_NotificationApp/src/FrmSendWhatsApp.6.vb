@@ -83,7 +83,7 @@ Partial Public Class FrmSendWhatsApp
                                 FileURL = ""
                             End If
                             ApiResult = ClsNotificationApp_I.SendFileWithText(MobileNo, FileURL, Message, "", "")
-                            If ApiResult = "" Then
+                            If ApiResult <> "" Then
                                 If InStr(ApiResult, "status:success", CompareMethod.Text) <= 0 Then
                                     Bulk_ERRORList = Bulk_ERRORList & "MobileNo. " & MobileNo & " | Api Error: " & ApiResult & vbNewLine
                                 End If
@@ -213,7 +213,7 @@ Partial Public Class FrmSendWhatsApp
                         End If
                         Try
                             ApiResult = ClsNotificationApp_I.SendContact(MobileNo, ContactName, ContactNumber, "", "")
-                            If ApiResult = "" Then
+                            If ApiResult <> "" Then
                                 If InStr(ApiResult, "status:success", CompareMethod.Text) <= 0 Then
                                     ErrorList = ErrorList & "MobileNo. " & MobileNo & " | Api Error: " & ApiResult & vbNewLine
                                 End If
@@ -323,7 +323,7 @@ Partial Public Class FrmSendWhatsApp
                         End If
                         Try
                             ApiResult = ClsNotificationApp_I.SendLocation(MobileNo, Latitude, Longitude, Name, Address, URL, "", "", "")
-                            If ApiResult = "" Then
+                            If ApiResult <> "" Then
                                 If InStr(ApiResult, "status:success", CompareMethod.Text) <= 0 Then
                                     ErrorList = ErrorList & "MobileNo. " & MobileNo & " | Api Error: " & ApiResult & vbNewLine
                                 End If

@@ -334,7 +334,7 @@ Partial Public Class FrmSendWhatsApp
                 ' must be "message".
                 If Split(Split(ApiResult, ",")(1), ":").Length > 1 Then
                     If Split(Split(ApiResult, ",")(1), ":")(0).ToString.ToUpper = "MESSAGE" Then
-                        Webhook = Split(Split(ApiResult, ",")(1), ":")(1).ToString
+                        Webhook = Split(Split(ApiResult, ",")(1), ":", 2)(1).ToString
                         TxtWebhookURL.Text = Webhook
                     End If
                 End If
