@@ -1,5 +1,3 @@
-Imports OfficeOpenXml
-
 ''' <summary>
 ''' Each command run as a user runs it (Module1.Main with its arguments), checked on the
 ''' stand-in's store, the box it shows and the log file it writes in the working folder.

@@ -1,7 +1,3 @@
-Imports System.Net
-Imports System.Reflection
-Imports Newtonsoft.Json.Linq
-
 <CollectionDefinition("StandIns")>
 Public Class StandInsCollection
     Implements ICollectionFixture(Of StandIns)

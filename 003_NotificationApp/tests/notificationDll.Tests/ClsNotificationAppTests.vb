@@ -1,5 +1,3 @@
-Imports notificationDll
-
 ''' <summary>ClsNotificationApp against the messaging service and FTP stand-ins; each test has its own account.</summary>
 Public Class ClsNotificationAppTests
     Implements IClassFixture(Of StandIns)
