@@ -1,12 +1,14 @@
 Public Class FrmLogin
+    Private ReadOnly SourceObjectFile As String = Application.StartupPath & "\SourceObject.dll"
+
     ''' <summary>
     ''' The instance id signed in with is remembered as the first line of SourceObject.dll, which
     ''' BtnMenu_Logout rewrites with a blank first line. While that line holds an id, the sign-in
     ''' runs with it without asking.
     ''' </summary>
     Private Sub FrmLogin_Shown(sender As Object, e As EventArgs) Handles Me.Shown
-        If IO.File.Exists(Application.StartupPath & "\SourceObject.dll") Then
-            Dim SourceFileText() As String = IO.File.ReadAllLines(Application.StartupPath & "\SourceObject.dll")
+        If IO.File.Exists(SourceObjectFile) Then
+            Dim SourceFileText() As String = IO.File.ReadAllLines(SourceObjectFile)
             If SourceFileText.Length > 0 AndAlso SourceFileText(0).Trim <> "" Then
                 TxtInstanceID.Text = SourceFileText(0).Trim
                 BtnLogin.PerformClick()
@@ -42,12 +44,12 @@ Public Class FrmLogin
             IsInboxAvailable = DT.Columns.Contains("Inbox") AndAlso Row("Inbox").ToString.ToUpper = "TRUE"
 
             Dim SourceFileText() As String = {""}
-            If IO.File.Exists(Application.StartupPath & "\SourceObject.dll") Then
-                SourceFileText = IO.File.ReadAllLines(Application.StartupPath & "\SourceObject.dll")
+            If IO.File.Exists(SourceObjectFile) Then
+                SourceFileText = IO.File.ReadAllLines(SourceObjectFile)
             End If
             If SourceFileText.Length = 0 Then SourceFileText = {""}
             SourceFileText(0) = TxtInstanceID.Text.Trim
-            IO.File.WriteAllLines(Application.StartupPath & "\SourceObject.dll", SourceFileText)
+            IO.File.WriteAllLines(SourceObjectFile, SourceFileText)
             Me.Close()
         Catch ex As Exception
             MsgBox(ex.Message)

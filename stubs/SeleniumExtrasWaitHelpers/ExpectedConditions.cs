@@ -15,28 +15,22 @@ namespace SeleniumExtras.WaitHelpers
 
         public static Func<IWebDriver, IWebElement> ElementIsVisible(By locator)
         {
-            return driver =>
-            {
-                try
-                {
-                    IWebElement element = driver.FindElement(locator);
-                    return element.Displayed ? element : null;
-                }
-                catch (StaleElementReferenceException)
-                {
-                    return null;
-                }
-            };
+            return Shown(locator, false);
         }
 
         public static Func<IWebDriver, IWebElement> ElementToBeClickable(By locator)
+        {
+            return Shown(locator, true);
+        }
+
+        private static Func<IWebDriver, IWebElement> Shown(By locator, bool enabled)
         {
             return driver =>
             {
                 try
                 {
                     IWebElement element = driver.FindElement(locator);
-                    return element.Displayed && element.Enabled ? element : null;
+                    return element.Displayed && (!enabled || element.Enabled) ? element : null;
                 }
                 catch (StaleElementReferenceException)
                 {

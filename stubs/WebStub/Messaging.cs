@@ -110,19 +110,13 @@ public static class Messaging
         Reply(new JsonObject { ["status"] = "error", ["message"] = message }, status);
     static IResult Success(string message, JsonNode data = null)
     {
-        var reply = new JsonObject { ["status"] = "success", ["message"] = message };
+        var reply = new JsonObject { ["status"] = "success" };
+        if (message != null) reply["message"] = message;
         if (data != null) reply["data"] = data;
         reply["responsetime"] = 0;
         return Reply(reply);
     }
-    static IResult List(IEnumerable<JsonObject> rows, string message = null)
-    {
-        var reply = new JsonObject { ["status"] = "success" };
-        if (message != null) reply["message"] = message;
-        reply["data"] = new JsonArray(rows.ToArray<JsonNode>());
-        reply["responsetime"] = 0;
-        return Reply(reply);
-    }
+    static IResult List(IEnumerable<JsonObject> rows, string message = null) => Success(message, new JsonArray(rows.ToArray<JsonNode>()));
     static string Iso(DateTime? time) => time?.ToString("yyyy-MM-ddTHH:mm:ss");
 
     static IResult Call(string method, HttpRequest request)
@@ -162,8 +156,7 @@ public static class Messaging
                 var onlyNew = string.Equals(q["onlyNew"], "true", StringComparison.OrdinalIgnoreCase);
                 var incoming = Page(account.Incoming.Where(m => InDates(m.CreatedAt, q) && (phone == "0" || m.Fields.GetValueOrDefault("phone") == phone)
                                                              && !(onlyNew && m.Read)), q).ToList();
-                if (onlyNew) incoming.ForEach(m => m.Read = true);
-                Save();
+                if (onlyNew) { incoming.ForEach(m => m.Read = true); Save(); }
                 return List(incoming.Select(m => Row(m.Id, m.CreatedAt, "incoming", m.Fields)));
             case "report":
                 return List(Page(account.Messages.Where(m => m.State != "queued" && InDates(m.CreatedAt, q)), q).Select(m =>
@@ -223,9 +216,9 @@ public static class Messaging
     }
 
     // Records a sent message in the account's queue (also for other areas of the stand-in).
-    public static Message Queue(Account account, string kind, string phone, Dictionary<string, string> fields)
+    public static Message Queue(Account account, string kind, string phone, Dictionary<string, string> fields, string state = "queued")
     {
-        var message = new Message { Id = account.Messages.Count + 1, Kind = kind, Phone = phone, Fields = fields };
+        var message = new Message { Id = account.Messages.Count + 1, Kind = kind, Phone = phone, Fields = fields, State = state };
         account.Messages.Add(message);
         Save();
         return message;

@@ -42,8 +42,7 @@ static class WhatsAppWeb
                 if (account == null || !OnWhatsApp(account, phone)) return Results.BadRequest();
                 var fields = new Dictionary<string, string> { ["message"] = form["text"] };
                 if (!string.IsNullOrEmpty(form["file"])) { fields["file"] = form["file"]; fields["fileSize"] = form["fileSize"]; }
-                Messaging.Queue(account, "web", phone, fields).State = "sent";
-                Messaging.Save();
+                Messaging.Queue(account, "web", phone, fields, "sent");
                 return Results.Json(new { status = "success" });
             }
         });
