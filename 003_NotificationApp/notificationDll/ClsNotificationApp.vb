@@ -305,7 +305,6 @@ Public Class ClsNotificationApp
             If InStr(Pair, "=") > 1 Then Url &= "&" & Uri.EscapeDataString(Mid(Pair, 1, InStr(Pair, "=") - 1)) & "=" & Uri.EscapeDataString(Mid(Pair, InStr(Pair, "=") + 1))
         Next
         Try
-            ServicePointManager.SecurityProtocol = ServicePointManager.SecurityProtocol Or SecurityProtocolType.Tls12
             Using Client As New WebClient With {.Encoding = Text.Encoding.UTF8}
                 Return Client.DownloadString(Url)
             End Using

@@ -33,7 +33,7 @@ Public Class FrmLogin
             Dim DT As New DataTable
             ConvertJsonToDataTable(Result, DT, , , , True)
             Dim Rows() As DataRow = New DataRow(0) {}
-            ConvertJsonToDataTable(Result, DT, Rows)
+            ConvertJsonToDataTable(Result, DT, Rows, , , False)
             Dim Row As DataRow = Rows.LastOrDefault(Function(R) R IsNot Nothing)
             If Row Is Nothing OrElse Not DT.Columns.Contains("Status") OrElse Row("Status").ToString.ToUpper.Trim <> "ACTIVE" Then
                 MsgBox("Login Fail." & vbCrLf & "Result: " & Result, MsgBoxStyle.Critical, "Login")

@@ -1,6 +1,6 @@
 // Stand-in for the company's SQL Server. A small TDS 7.4 server, written from the public MS-TDS
 // documentation, that answers System.Data.SqlClient on 127.0.0.1: PRELOGIN (no encryption), LOGIN7
-// (its Initial Catalog picks the database), SQL batches and RPC sp_executesql calls with parameters.
+// (its Initial Catalog picks the database), SQL batches and RPC sp_executesql calls with NVARCHAR parameters.
 // Every statement is handed on to SQLite, one file per catalog (DIR/CATALOG.db). Result columns carry
 // the types SQL Server gives for their declared types; SQLite errors come back as SQL Server errors.
 // Usage: SqlServerStub --data DIR --port 14330 [--load CATALOG=FILE.sql ...]
@@ -38,7 +38,7 @@ while (true)
     new Thread(() => new Tds(client, data).Serve()) { IsBackground = true }.Start();
 }
 
-enum Kind { Int, Bit, Dec, Float, Date, Str, Bin }
+enum Kind { Int, Dec, Date, Str }
 
 record Col(string Name, Kind Kind, int Size = 0, int Prec = 0, int Scale = 0);
 
@@ -169,65 +169,18 @@ class Tds(TcpClient client, string dir)
         Run((string)prms[0].Item2, prms.Skip(2), true);
     }
 
-    // One parameter's TYPE_INFO and value, as the value SQLite binds.
+    // One NVARCHAR parameter's TYPE_INFO and value (the only type the callers send), as the text SQLite binds.
     static object ReadValue(byte[] m, ref int p)
     {
         byte t = m[p++];
-        if (t is 0x26 or 0x68 or 0x6D or 0x6E or 0x6F or 0x24) // INTN BITN FLTN MONEYN DATETIMN GUID
-        {
-            int len = m[++p]; p++;
-            var v = m.AsSpan(p, len);
-            p += len;
-            if (len == 0) return DBNull.Value;
-            return t switch
-            {
-                0x26 => len switch { 1 => (long)v[0], 2 => BitConverter.ToInt16(v), 4 => BitConverter.ToInt32(v), _ => BitConverter.ToInt64(v) },
-                0x68 => (long)v[0],
-                0x6D => len == 4 ? BitConverter.ToSingle(v) : BitConverter.ToDouble(v),
-                0x6E => (len == 4 ? BitConverter.ToInt32(v) : (long)BitConverter.ToInt32(v) << 32 | BitConverter.ToUInt32(v[4..])) / 10000.0,
-                0x6F => DateText(len == 4 ? new DateTime(1900, 1, 1).AddDays(BitConverter.ToUInt16(v)).AddMinutes(BitConverter.ToUInt16(v[2..]))
-                                          : new DateTime(1900, 1, 1).AddDays(BitConverter.ToInt32(v)).AddMilliseconds(BitConverter.ToUInt32(v[4..]) / 0.3)),
-                _ => new Guid(v).ToString(),
-            };
-        }
-        if (t is 0x6A or 0x6C) // DECIMALN NUMERICN: length, precision, scale; sign then magnitude
-        {
-            int scale = m[p + 2], len = m[p + 3];
-            p += 4 + len;
-            if (len == 0) return DBNull.Value;
-            var bits = new int[4];
-            Buffer.BlockCopy(m, p - len + 1, bits, 0, len - 1);
-            return (double)new decimal(bits[0], bits[1], bits[2], m[p - len] == 0, (byte)scale);
-        }
-        if (t is 0xE7 or 0xEF or 0xA7 or 0xAF or 0xA5 or 0xAD) // (N)VARCHAR (N)CHAR VARBINARY BINARY
-        {
-            int max = BitConverter.ToUInt16(m, p);
-            p += t is 0xA5 or 0xAD ? 2 : 7; // max length, collation
-            byte[] b;
-            if (max == 0xFFFF) // PLP: total length, then chunks ending with a zero length
-            {
-                bool isNull = BitConverter.ToUInt64(m, p) == ulong.MaxValue;
-                p += 8;
-                var chunks = new MemoryStream();
-                for (int n; !isNull && (n = BitConverter.ToInt32(m, p)) != 0; p += n) { p += 4; chunks.Write(m, p, n); }
-                if (isNull) return DBNull.Value;
-                p += 4;
-                b = chunks.ToArray();
-            }
-            else
-            {
-                int n = BitConverter.ToUInt16(m, p);
-                p += 2;
-                if (n == 0xFFFF) return DBNull.Value;
-                b = m[p..(p + n)];
-                p += n;
-            }
-            return t is 0xE7 or 0xEF ? Encoding.Unicode.GetString(b) : t is 0xA7 or 0xAF ? Encoding.Latin1.GetString(b) : b;
-        }
-        throw new NotSupportedException($"Parameter type 0x{t:X2} is not supported.");
+        if (t != 0xE7) throw new NotSupportedException($"Parameter type 0x{t:X2} is not supported.");
+        p += 7; // max length, collation
+        int n = BitConverter.ToUInt16(m, p);
+        p += 2;
+        if (n == 0xFFFF) return DBNull.Value;
+        p += n;
+        return Encoding.Unicode.GetString(m, p - n, n);
     }
-
-    static string DateText(DateTime d) => d.ToString("yyyy-MM-dd HH:mm:ss.fff", Inv);
 
     void Run(string sql, IEnumerable<(string, object)> prms, bool rpc)
     {
@@ -259,9 +212,9 @@ class Tds(TcpClient client, string dir)
                     cols.Add(decl != null ? FromDeclared(rd.GetName(i), decl) : FromValues(rd.GetName(i), rows, i));
                 }
                 var values = rows.Select(r => cols.Select((c, i) => Convert(c, r[i])).ToArray()).ToList();
-                for (int i = 0; i < cols.Count; i++) // text or binary over 8000 bytes goes as nvarchar(max) / varbinary(max)
-                    if (cols[i].Kind is Kind.Str or Kind.Bin)
-                        cols[i] = cols[i] with { Size = values.Any(r => (r[i] as string)?.Length > 4000 || (r[i] as byte[])?.Length > 8000) ? 0xFFFF : 8000 };
+                for (int i = 0; i < cols.Count; i++) // text over 8000 bytes goes as nvarchar(max)
+                    if (cols[i].Kind is Kind.Str)
+                        cols[i] = cols[i] with { Size = values.Any(r => (r[i] as string)?.Length > 4000) ? 0xFFFF : 8000 };
                 Columns(cols);
                 foreach (var row in values) Row(cols, row);
                 Done(rpc ? (byte)0xFF : (byte)0xFD, 0x11, 0xC1, rows.Count);
@@ -328,18 +281,9 @@ class Tds(TcpClient client, string dir)
         int a = m.Groups[2].Success ? int.Parse(m.Groups[2].Value) : 18, b = m.Groups[3].Success ? int.Parse(m.Groups[3].Value) : 0;
         return m.Groups[1].Value switch
         {
-            "int" or "integer" => new(name, Kind.Int, 4),
-            "bigint" => new(name, Kind.Int, 8),
-            "smallint" => new(name, Kind.Int, 2),
-            "tinyint" => new(name, Kind.Int, 1),
-            "bit" => new(name, Kind.Bit, 1),
-            "decimal" or "numeric" => new(name, Kind.Dec, 0, a, b),
-            "money" => new(name, Kind.Dec, 0, 19, 4),
-            "smallmoney" => new(name, Kind.Dec, 0, 10, 4),
-            "float" => new(name, Kind.Float, 8),
-            "real" => new(name, Kind.Float, 4),
-            "datetime" or "smalldatetime" or "date" or "datetime2" => new(name, Kind.Date, 8),
-            "binary" or "varbinary" or "image" => new(name, Kind.Bin),
+            "int" => new(name, Kind.Int, 4),
+            "decimal" => new(name, Kind.Dec, 0, a, b),
+            "datetime" => new(name, Kind.Date, 8),
             _ => new(name, Kind.Str),
         };
     }
@@ -349,7 +293,6 @@ class Tds(TcpClient client, string dir)
     {
         var values = rows.Select(r => r[i]).Where(v => v is not DBNull).ToList();
         if (values.Any(v => v is string)) return new(name, Kind.Str);
-        if (values.Any(v => v is byte[])) return new(name, Kind.Bin);
         if (values.Any(v => v is double))
             return new(name, Kind.Dec, 0, 38, values.Max(v => Math.Min(10, decimal.GetBits(System.Convert.ToDecimal(v))[3] >> 16 & 0xFF)));
         return new(name, Kind.Int, values.All(v => (long)v is >= int.MinValue and <= int.MaxValue) ? 4 : 8);
@@ -363,12 +306,9 @@ class Tds(TcpClient client, string dir)
         return c.Kind switch
         {
             Kind.Int => blank ? 0L : System.Convert.ToInt64(v, Inv),
-            Kind.Bit => !blank && System.Convert.ToDouble(v, Inv) != 0,
             Kind.Dec => SqlDecimal.ConvertToPrecScale(new SqlDecimal(System.Convert.ToDecimal(v, Inv)), c.Prec, c.Scale),
-            Kind.Float => System.Convert.ToDouble(v, Inv),
             Kind.Date => blank ? new DateTime(1900, 1, 1) : v is string t ? DateTime.Parse(t, Inv) : System.Convert.ToDateTime(v, Inv),
-            Kind.Bin => v as byte[] ?? Encoding.UTF8.GetBytes(System.Convert.ToString(v, Inv)),
-            _ => v is byte[] bytes ? Encoding.UTF8.GetString(bytes) : System.Convert.ToString(v, Inv),
+            _ => System.Convert.ToString(v, Inv),
         };
     }
 
@@ -383,11 +323,8 @@ class Tds(TcpClient client, string dir)
             switch (c.Kind)
             {
                 case Kind.Int: w.Write([0x26, (byte)c.Size]); break;
-                case Kind.Bit: w.Write([0x68, 1]); break;
-                case Kind.Float: w.Write([0x6D, (byte)c.Size]); break;
                 case Kind.Date: w.Write([0x6F, 8]); break;
                 case Kind.Dec: w.Write([0x6A, (byte)DecLength(c.Prec), (byte)c.Prec, (byte)c.Scale]); break;
-                case Kind.Bin: w.Write((byte)0xA5); w.Write((ushort)c.Size); break;
                 default: w.Write((byte)0xE7); w.Write((ushort)c.Size); w.Write(Collation); break;
             }
             BVarChar(c.Name);
@@ -402,7 +339,7 @@ class Tds(TcpClient client, string dir)
             var (c, v) = (cols[i], row[i]);
             if (v == null)
             {
-                if (c.Size == 0xFFFF) w.Write(ulong.MaxValue); else if (c.Kind is Kind.Str or Kind.Bin) w.Write((ushort)0xFFFF); else w.Write((byte)0);
+                if (c.Size == 0xFFFF) w.Write(ulong.MaxValue); else if (c.Kind is Kind.Str) w.Write((ushort)0xFFFF); else w.Write((byte)0);
                 continue;
             }
             switch (c.Kind)
@@ -410,10 +347,8 @@ class Tds(TcpClient client, string dir)
                 case Kind.Int:
                     w.Write((byte)c.Size);
                     long n = (long)v;
-                    if (c.Size == 1) w.Write((byte)n); else if (c.Size == 2) w.Write((short)n); else if (c.Size == 4) w.Write((int)n); else w.Write(n);
+                    if (c.Size == 4) w.Write((int)n); else w.Write(n);
                     break;
-                case Kind.Bit: w.Write((byte)1); w.Write((bool)v); break;
-                case Kind.Float: w.Write((byte)c.Size); if (c.Size == 4) w.Write((float)(double)v); else w.Write((double)v); break;
                 case Kind.Date:
                     var d = (DateTime)v;
                     w.Write((byte)8); w.Write((d.Date - new DateTime(1900, 1, 1)).Days); w.Write((uint)(d.TimeOfDay.Ticks * 3 / 100000));
@@ -425,7 +360,7 @@ class Tds(TcpClient client, string dir)
                     foreach (int part in dec.Data.Take((len - 1) / 4)) w.Write(part);
                     break;
                 default:
-                    var bytes = v as byte[] ?? Encoding.Unicode.GetBytes((string)v);
+                    var bytes = Encoding.Unicode.GetBytes((string)v);
                     if (c.Size != 0xFFFF) { w.Write((ushort)bytes.Length); w.Write(bytes); break; }
                     w.Write((ulong)bytes.Length); // PLP: total length, one chunk, terminator
                     if (bytes.Length > 0) { w.Write(bytes.Length); w.Write(bytes); }

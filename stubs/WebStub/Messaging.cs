@@ -1,5 +1,5 @@
 // Stand-in for the messaging service behind 001_MessagingApp's API mode and 003's notificationDll.
-// Contract (NOTES.md): GET http://127.0.0.1:5080/api/{method}?token={instance id}&name=value...; compact one-line
+// Contract: GET http://127.0.0.1:5080/api/{method}?token={instance id}&name=value...; compact one-line
 // JSON replies; an unknown token gets HTTP 401 {"status":"error","message":"Invalid token"}, a refused call HTTP 400
 // {"status":"error","message":...}. The store is DATA_DIR/messaging.json (accounts with their queue of sent
 // messages, groups, contacts and incoming messages), written after every change.
@@ -21,9 +21,10 @@
 //                 not linked: {"status":"success","data":"<URL of qrImage>"};  qrImage: the PNG of the code to scan
 //   groups        {"status":"success","message":"Group list","data":[{"Id":..,"Name":..,"Members":[numbers]}],"responsetime":0}
 //   contacts      {"status":"success","message":"Contact list","data":[{"Id":number,"Name":..}],"responsetime":0}
-//   inbox         from, to (dd-MM-yyyy), onlyNew (True: unread only, then marked read), phone ("0": all), page (0: all)
-//   report        type (Message), status (Processed: delivered, read or failed), from, to, page
-//                 both: {"status":"success","data":[{"Id":..,"Phone":..,"Text":..,"CreatedAt":..,...}],"responsetime":0}
+//   inbox         from, to (dd-MM-yyyy), onlyNew (True: unread only, then marked read)
+//   report        type (Message), status (Processed: delivered, read or failed), from, to
+//                 both: {"status":"success","data":[{"Id":..,"Phone":..,"Text":..,"CreatedAt":..,...}],"responsetime":0};
+//                 no rows: a bare [] (the callers' text rewriting and parser turn it into no rows and no columns)
 //   queueCount    {"status":"success","message":"Queue count","data":N,"responsetime":0}
 //   failQueue     every queued message fails                  logout: unlinks the account (a new code to scan)
 //   getWebhook / setWebhook (url)  {"status":"success","message":"<url>","responsetime":0}
@@ -32,7 +33,7 @@
 //             inbox (true), linked (false), wid, name
 //   link      the phone scanning the code: the account becomes linked [wid, name]
 //   group     id, name, members (comma-separated numbers)        contact   id (number), name
-//   incoming  a message to the account: phone, text [id, link, mediaType, lat, lng, name, contact, at (ISO time)]; replies its id
+//   incoming  a message to the account: phone, text [link, lat, lng, name, contact]; replies its id
 //   deliver   every queued message is delivered now [read=true: and read]
 using System.Text.Encodings.Web;
 using System.Text.Json;
@@ -117,6 +118,7 @@ public static class Messaging
         return Reply(reply);
     }
     static IResult List(IEnumerable<JsonObject> rows, string message = null) => Success(message, new JsonArray(rows.ToArray<JsonNode>()));
+    static IResult Rows(List<JsonObject> rows) => rows.Count == 0 ? Reply(new JsonArray()) : List(rows);
     static string Iso(DateTime? time) => time?.ToString("yyyy-MM-ddTHH:mm:ss");
 
     static IResult Call(string method, HttpRequest request)
@@ -152,14 +154,12 @@ public static class Messaging
                 return List(account.Contacts.Select(c => new JsonObject { ["Id"] = c.Id, ["Name"] = c.Name }), "Contact list");
             case "inbox":
                 if (!account.Inbox) return Error("Inbox is not enabled for this account", 403);
-                var phone = (string)q["phone"] ?? "0";
                 var onlyNew = string.Equals(q["onlyNew"], "true", StringComparison.OrdinalIgnoreCase);
-                var incoming = Page(account.Incoming.Where(m => InDates(m.CreatedAt, q) && (phone == "0" || m.Fields.GetValueOrDefault("phone") == phone)
-                                                             && !(onlyNew && m.Read)), q).ToList();
+                var incoming = account.Incoming.Where(m => InDates(m.CreatedAt, q) && !(onlyNew && m.Read)).ToList();
                 if (onlyNew) { incoming.ForEach(m => m.Read = true); Save(); }
-                return List(incoming.Select(m => Row(m.Id, m.CreatedAt, "incoming", m.Fields)));
+                return Rows(incoming.Select(m => Row(m.Id, m.CreatedAt, "incoming", m.Fields)).ToList());
             case "report":
-                return List(Page(account.Messages.Where(m => m.State != "queued" && InDates(m.CreatedAt, q)), q).Select(m =>
+                return Rows(account.Messages.Where(m => m.State != "queued" && InDates(m.CreatedAt, q)).Select(m =>
                 {
                     var row = Row(m.Id.ToString(), m.CreatedAt, m.Kind, m.Fields);
                     row["Phone"] = m.Phone;
@@ -168,7 +168,7 @@ public static class Messaging
                     row["UpdatedAt"] = Iso(m.UpdatedAt);
                     row["ReadAt"] = Iso(m.ReadAt);
                     return row;
-                }));
+                }).ToList());
             case "queueCount":
                 return Success("Queue count", account.Messages.Count(m => m.State == "queued"));
             case "failQueue":
@@ -233,7 +233,7 @@ public static class Messaging
         {
             ["Id"] = id, ["Phone"] = F("phone"), ["Text"] = F("message") != "" ? F("message") : F("text") != "" ? F("text") : F("template"),
             ["CreatedAt"] = Iso(createdAt), ["isMedia"] = link != "", ["Link"] = link, ["MediaPath"] = "",
-            ["MediaType"] = link == "" ? "" : F("mediaType") != "" ? F("mediaType") : Regex.IsMatch(link, @"\.(png|jpe?g|gif)$", RegexOptions.IgnoreCase) ? "image" : "document",
+            ["MediaType"] = link == "" ? "" : Regex.IsMatch(link, @"\.(png|jpe?g|gif)$", RegexOptions.IgnoreCase) ? "image" : "document",
             ["IsLocation"] = F("lat") != "", ["Name"] = F("name"), ["DegreesLatitude"] = F("lat"), ["DegreesLongitude"] = F("lng"),
             ["IsContact"] = kind == "sendContact" || F("contact") != "", ["DisplayName"] = kind == "sendContact" ? F("name") : F("contact"),
         };
@@ -244,9 +244,6 @@ public static class Messaging
         bool Parse(string key, out DateTime date) => DateTime.TryParseExact(q[key], "dd-MM-yyyy", null, System.Globalization.DateTimeStyles.None, out date);
         return (!Parse("from", out var from) || time.Date >= from) && (!Parse("to", out var to) || time.Date <= to);
     }
-
-    static IEnumerable<T> Page<T>(IEnumerable<T> rows, IQueryCollection q) =>
-        int.TryParse(q["page"], out var page) && page > 0 ? rows.Skip((page - 1) * 100).Take(100) : rows;
 
     static IResult Admin(string action, HttpRequest request)
     {
@@ -283,9 +280,9 @@ public static class Messaging
             case "incoming":
                 var message = new Incoming
                 {
-                    Id = Value("id", "in" + (account.Incoming.Count + 1)),
-                    CreatedAt = DateTime.Parse(Value("at", Iso(DateTime.Now))),
-                    Fields = q.Where(p => p.Key != "token" && p.Key != "id" && p.Key != "at").ToDictionary(p => p.Key, p => (string)p.Value),
+                    Id = "in" + (account.Incoming.Count + 1),
+                    CreatedAt = DateTime.Now,
+                    Fields = q.Where(p => p.Key != "token").ToDictionary(p => p.Key, p => (string)p.Value),
                 };
                 account.Incoming.Add(message);
                 Save();

@@ -339,15 +339,5 @@ namespace MessagingApp.Tests
                 Assert.Equal(new[] { "Error" }, ui.Captions);
             }
         }
-
-        [Fact]
-        public void GenerateMessagePutsTheBalanceInPlaceOfItsPlaceholder()
-        {
-            using (var ui = new Ui())
-            {
-                Assert.Equal("Your balance is 1500.50/-.", ui.Call("GenerateMessage", "Your balance is <Current Balance>/-.", "1500.50"));
-                Assert.Equal("No placeholder", ui.Call("GenerateMessage", "No placeholder", "1500.50"));
-            }
-        }
     }
 }

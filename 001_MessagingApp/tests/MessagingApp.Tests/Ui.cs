@@ -41,11 +41,6 @@ namespace MessagingApp.Tests
             typeof(frmMessage).GetMethod(handler, BindingFlags.NonPublic | BindingFlags.Instance).Invoke(Form, new object[] { Form, e ?? EventArgs.Empty });
         }
 
-        public object Call(string method, params object[] arguments)
-        {
-            return typeof(frmMessage).GetMethod(method, BindingFlags.NonPublic | BindingFlags.Instance).Invoke(Form, arguments);
-        }
-
         public T Get<T>(string field)
         {
             return (T)typeof(frmMessage).GetField(field, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(Form);

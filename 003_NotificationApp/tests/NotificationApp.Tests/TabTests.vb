@@ -205,6 +205,28 @@ Public Class TabTests
     End Sub
 
     <Fact>
+    Public Sub EmptyReportShowsNoRowsAndEmptyInboxSaysNoDataFound()
+        Dim Report As Object = Nothing
+        Run(Sub(W)
+                ClsNotificationApp_I.SendText("919811111111", "Hello")
+                Svc.Admin("deliver", Token)
+                Svc.Admin("incoming", Token, "phone=919855555555&text=Hi")
+                W.TabControl.SelectedTab = W.TP_DeliveryReport
+                W.DTP_DeliveryFromDate.Value = New Date(2020, 1, 1)
+                W.DTP_DeliveryToDate.Value = New Date(2020, 1, 31)
+                W.BtnGetDeliveryReport.PerformClick()
+                Report = W.DGV_DeliveryReport.DataSource
+                W.TabControl.SelectedTab = W.TP_Inbox
+                W.ChkOnlyNewMesage.Checked = True
+                W.BtnReadInbox.PerformClick()
+                W.BtnReadInbox.PerformClick()
+            End Sub)
+
+        Assert.Null(Report)
+        Assert.Equal({"No Data Found...!!!"}, Boxes.Seen.Where(Function(S) S <> "Notification Services"))
+    End Sub
+
+    <Fact>
     Public Sub BalanceTextWithExpiryReordered()
         Dim Text As String = ""
         Run(Sub(W)

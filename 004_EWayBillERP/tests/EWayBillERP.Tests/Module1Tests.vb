@@ -1,20 +1,31 @@
+''' <summary>
+''' The stand-ins with catalog Erp made from the company schema and Rows.sql, and the e-way bill
+''' account the Save test posts with.
+''' </summary>
+Public Class ErpStandIns
+    Inherits StandIns
+
+    Public Sub New()
+        MyBase.New("--load ""Erp={0}/database/CompanyDatabase.sql"" --load ""Erp={0}/004_EWayBillERP/tests/EWayBillERP.Tests/Rows.sql""")
+        File.WriteAllText(Path.Combine(DataDir, "ewaybill-account.json"), "{""client_Id"":""cid"",""client_Secret"":""sec"",""GSTIN"":""32AAACR1234A1Z5""}")
+    End Sub
+End Class
+
 Public Class Module1Tests
-    Implements IClassFixture(Of StandIns), IDisposable
+    Implements IClassFixture(Of ErpStandIns), IDisposable
 
     Private Const Server As String = "æ127.0.0.1,14330æErpæ"
     Private Const Folder As String = "C:\RALNEZOData\EwayBillJSON\"
-    Private ReadOnly standIns As StandIns
+    Private ReadOnly standIns As ErpStandIns
     Private ReadOnly runFolder As String = Path.Combine(Path.GetTempPath(), "ewbrun" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly closer As New Timer With {.Interval = 200}
+    ' Closes the message boxes main shows, as a user's click would.
+    Private ReadOnly closer As New Closer
 
-    Public Sub New(standIns As StandIns)
+    Public Sub New(standIns As ErpStandIns)
         Me.standIns = standIns
         ' The program writes into the literal folder C:\RALNEZOData\EwayBillJSON\ under the current directory.
         Directory.CreateDirectory(runFolder)
         Environment.CurrentDirectory = runFolder
-        ' Closes the message boxes main shows, as a user's click would.
-        AddHandler closer.Tick, Sub() If Application.OpenForms.Count > 0 Then Application.OpenForms(0).Close()
-        closer.Start()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

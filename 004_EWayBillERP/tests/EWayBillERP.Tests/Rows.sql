@@ -1,14 +1,4 @@
-''' <summary>
-''' Starts the stand-ins once for the tests (stubs/start) with catalog Erp filled from the company schema and the
-''' rows below, and sets up the e-way bill account the Save test posts with.
-''' </summary>
-Public Class StandIns
-    Implements IDisposable
-
-    Public ReadOnly DataDir As String = Path.Combine(Path.GetTempPath(), "ewb" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly repo As String = AppDomain.CurrentDomain.BaseDirectory
-
-    Private Const Rows As String = "
+-- Rows for catalog Erp (on database/CompanyDatabase.sql) that the tests' e-way bills are made from.
 INSERT INTO tblCompanyMaster VALUES ('32AAACR1234A1Z5', 'Ralnezo Traders', 'MG Road 12', 'Kochi', '682001', 'Kerala-32');
 INSERT INTO tblEwayBill (InvID, subSupplyType, docType, fromPincode, toGstin, toAddr1, Placeofconsignee, Pincodeoftheconsignee, toStateCode,
     transMode, vehicleType, transDistance, transporterName, transDocNo, transDocDate, vehicleNo) VALUES
@@ -24,26 +14,4 @@ INSERT INTO tblSales (InvId, InvNo, VchTypeID, VchType, BillType, InvDate, Party
   (104, 'INV/104', 1, 'Sales', 'Retail', '2024-03-09', 'Ship Street 4', '29BBBCS5678B1Z2', 'Sharma Stores', 0, 29, 100.00, 0, 0, 18.00, 0, 0, 118.00);
 INSERT INTO tblItemMaster VALUES (1, 'Steel Rod', '7214', 'NOS'), (2, 'Cement Bag', '2523', 'BAG');
 INSERT INTO tblsalesItem VALUES (101, 1, 1, 4, 600.00, 0, 0, 18.00, 0), (101, 2, 2, 10, 400.00, 0, 0, 18.00, 0),
-  (102, 1, 2, 5, 500.00, 0, 0, 18.00, 0), (103, 1, 1, 1, 100.00, 0, 0, 18.00, 0), (104, 1, 1, 1, NULL, 0, 0, 18.00, 0);"
-
-    Public Sub New()
-        Do Until File.Exists(Path.Combine(repo, "BackEnd.slnx"))
-            repo = Path.GetDirectoryName(repo)
-        Loop
-        Directory.CreateDirectory(DataDir)
-        File.WriteAllText(Path.Combine(DataDir, "rows.sql"), Rows)
-        File.WriteAllText(Path.Combine(DataDir, "ewaybill-account.json"), "{""client_Id"":""cid"",""client_Secret"":""sec"",""GSTIN"":""32AAACR1234A1Z5""}")
-        Bash(String.Format("""{0}/stubs/start"" ""{1}"" --load ""Erp={0}/database/CompanyDatabase.sql"" --load ""Erp={1}/rows.sql""", repo, DataDir))
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Bash("""" & repo & "/stubs/stop""")
-        Directory.Delete(DataDir, True)
-    End Sub
-
-    Private Shared Sub Bash(arguments As String)
-        Dim run = Process.Start(New ProcessStartInfo("bash", arguments) With {.UseShellExecute = False})
-        run.WaitForExit()
-        If run.ExitCode <> 0 Then Throw New InvalidOperationException("bash " & arguments & " failed")
-    End Sub
-End Class
+  (102, 1, 2, 5, 500.00, 0, 0, 18.00, 0), (103, 1, 1, 1, 100.00, 0, 0, 18.00, 0), (104, 1, 1, 1, NULL, 0, 0, 18.00, 0);
