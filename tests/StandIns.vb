@@ -10,7 +10,7 @@ End Class
 Public Class StandIns
     Implements IDisposable
     Public ReadOnly DataDir As String = Path.Combine(Path.GetTempPath(), "si" & Guid.NewGuid().ToString("N"))
-    Protected ReadOnly Root As String = AppDomain.CurrentDomain.BaseDirectory
+    Private ReadOnly Root As String = AppDomain.CurrentDomain.BaseDirectory
 
     Public Sub New()
         Me.New("")
