@@ -24,7 +24,7 @@
 //   inbox         from, to (dd-MM-yyyy), onlyNew (True: unread only, then marked read)
 //   report        type (Message), status (Processed: delivered, read or failed), from, to
 //                 both: {"status":"success","data":[{"Id":..,"Phone":..,"Text":..,"CreatedAt":..,...}],"responsetime":0};
-//                 no rows: a bare [] (the callers' text rewriting and parser turn it into no rows and no columns)
+//                 no rows: ["No records found"] (the callers' parser gives a column and no rows: "No Data Found...!!!")
 //   queueCount    {"status":"success","message":"Queue count","data":N,"responsetime":0}
 //   failQueue     every queued message fails                  logout: unlinks the account (a new code to scan)
 //   getWebhook / setWebhook (url)  {"status":"success","message":"<url>","responsetime":0}
@@ -118,7 +118,7 @@ public static class Messaging
         return Reply(reply);
     }
     static IResult List(IEnumerable<JsonObject> rows, string message = null) => Success(message, new JsonArray(rows.ToArray<JsonNode>()));
-    static IResult Rows(List<JsonObject> rows) => rows.Count == 0 ? Reply(new JsonArray()) : List(rows);
+    static IResult Rows(List<JsonObject> rows) => rows.Count == 0 ? Reply(new JsonArray("No records found")) : List(rows);
     static string Iso(DateTime? time) => time?.ToString("yyyy-MM-ddTHH:mm:ss");
 
     static IResult Call(string method, HttpRequest request)

@@ -205,7 +205,7 @@ Public Class TabTests
     End Sub
 
     <Fact>
-    Public Sub EmptyReportShowsNoRowsAndEmptyInboxSaysNoDataFound()
+    Public Sub EmptyReportAndEmptyInboxSayNoDataFound()
         Dim Report As Object = Nothing
         Run(Sub(W)
                 ClsNotificationApp_I.SendText("919811111111", "Hello")
@@ -223,7 +223,7 @@ Public Class TabTests
             End Sub)
 
         Assert.Null(Report)
-        Assert.Equal({"No Data Found...!!!"}, Boxes.Seen.Where(Function(S) S <> "Notification Services"))
+        Assert.Equal({"No Data Found...!!!", "No Data Found...!!!"}, Boxes.Seen.Where(Function(S) S <> "Notification Services"))
     End Sub
 
     <Fact>
