@@ -113,6 +113,7 @@ namespace QRCODEGENERATOR
                 {
                     var qrCode = qrEncoder.Encode(websiteUrl);
                     renderer.WriteToStream(qrCode.Matrix, ImageFormat.Jpeg, stream);
+                    stream.Position = 0;
 
                     // The image is decoded back from the JPEG bytes in memory and then saved to
                     // disk.
@@ -126,6 +127,7 @@ namespace QRCODEGENERATOR
                     // the same number overwrites the earlier image.
                     string filePath = Path.Combine(savePath, H + ".jpeg");
                     image.Save(filePath, ImageFormat.Jpeg);
+                    image.Dispose();
 
                     MessageBox.Show("QR code saved successfully!");
                     Console.WriteLine(filePath);
