@@ -58,14 +58,14 @@ Public Module Module1
             MsgBox("Please enter an argument. There is no argument provided!", MsgBoxStyle.Information)
             Exit Sub
         End If
-        ' Any exception from here on lands in the empty Catch at the end. Nothing is shown,
-        ' nothing after the failing step is written, and the process exits normally.
+        ' Any exception from here on lands in the Catch at the end, which shows its message.
+        ' Nothing after the failing step is written.
         Try
             strSerUpdate = args(0)
             ' args(0) carries every setting as one string split on "æ": 0 action ("Generate" or
             ' "Save"), 1 SQL server, 2 company database, 3 invoice id, 4 optional service
             ' settings, 5 optional software type. With fewer than four parts, indexing throws and
-            ' the run ends silently in the outer Catch.
+            ' the run ends in the outer Catch.
             Dim SplitData() As String = strSerUpdate.Split("æ")
             TrType = SplitData(0).ToString()
             SqlServerName = SplitData(1).ToString()
@@ -288,8 +288,9 @@ FROM    tblEwayBill where InvID =" & InvId & ""
                             ' Always "O" in this branch, whatever tblEwayBill holds.
                             billItem.SupplyType = "O"
                             ' SubsuppType is text, so it is converted to Integer here, outside any
-                            ' Try. A non-numeric value ends the run with no file.
-                            billItem.SubSupplyType = SubsuppType
+                            ' Try. Empty text (no tblEwayBill row) gives 0; a non-numeric value ends
+                            ' the run with no file.
+                            billItem.SubSupplyType = If(SubsuppType = "", 0, SubsuppType)
                             billItem.DocType = "INV"
                             billItem.DocNo = dtSales.Rows(0)("InvNo").ToString()
                             ' The quoted slashes keep "/" as the separator whatever the current
@@ -302,17 +303,17 @@ FROM    tblEwayBill where InvID =" & InvId & ""
                             billItem.FromAddr2 = mCompanyAddr2
                             billItem.FromPlace = mCompanyPlace
                             ' fromPincode is a module field. If no tblEwayBill row set it, it is
-                            ' still Nothing, which converts to 0.
-                            billItem.FromPincode = fromPincode
+                            ' still Nothing, and the company's PostalCode is sent instead.
+                            billItem.FromPincode = If(fromPincode = "", mCompanyPincode, fromPincode)
                             billItem.FromStatecode = Trim(mCompanyStatecode)
                             billItem.ActualFromStatecode = Trim(mCompanyStatecode)
                             ' DataRow lookup by column name ignores case, so "partygstin" finds
                             ' PartyGSTIN.
                             billItem.toGstin = dtSales.Rows(0)("partygstin").ToString()
-                            ' Converted to Integer outside any Try, so an empty or non-numeric
-                            ' pincode ends the run here. The guarded assignment further down never
-                            ' runs in that case.
-                            billItem.toPincode = toPincode
+                            ' Converted to Integer outside any Try, so a non-numeric pincode ends
+                            ' the run here. An empty one (no tblEwayBill row or a NULL pincode)
+                            ' gives 0.
+                            billItem.toPincode = If(toPincode = "", 0, toPincode)
                             billItem.toAddr1 = dtSales.Rows(0)("partyaddress").ToString()
                             Try
                                 billItem.toAddr2 = toAddr2
@@ -399,11 +400,15 @@ FROM    tblEwayBill where InvID =" & InvId & ""
                     outputFile.Write(response)
                     outputFile.Close()
                     outputFile.Dispose()
-                    ' Starting a folder path opens it in the shell's file browser.
-                    Process.Start("C:\RALNEZOData\EwayBillJSON\")
+                    ' Starting a folder path opens it in the shell's file browser. The file is
+                    ' already written, so a failure to open the folder is not shown as the run's.
+                    Try
+                        Process.Start("C:\RALNEZOData\EwayBillJSON\")
+                    Catch ex As Exception
+                    End Try
                 ElseIf TrType = "Save" Then
                     ' With no fifth argument field, Url is "" and WebRequest.Create throws, which
-                    ' ends the run silently.
+                    ' ends the run.
                     Dim request As HttpWebRequest = DirectCast(WebRequest.Create(Url), HttpWebRequest)
                     request.Method = "POST"
                     ' Header values are sent wrapped in single quotes, e.g. abc is sent as 'abc'.
@@ -419,8 +424,8 @@ FROM    tblEwayBill where InvID =" & InvId & ""
                     request.ContentLength = byteArray.Length
                     Dim dataStream As Stream = request.GetRequestStream()
                     dataStream.Write(byteArray, 0, byteArray.Length)
-                    ' A non-success status makes GetResponse throw a WebException. The outer Catch
-                    ' swallows it, so no message appears.
+                    ' A non-success status makes GetResponse throw a WebException, which the outer
+                    ' Catch shows.
                     Dim response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
                     ' Debug.Print only runs in builds that define DEBUG.
                     Debug.Print(response.StatusDescription)
@@ -607,7 +612,7 @@ FROM    tblEwayBill where InvID =" & InvId & ""
                                 billItem.SupplyType = "O"
                             Catch ex As Exception
                             End Try
-                            billItem.SubSupplyType = SubsuppType
+                            billItem.SubSupplyType = If(SubsuppType = "", 0, SubsuppType)
                             ' In this branch DocType comes from tblEwayBill. The ERP branch always
                             ' sends "INV".
                             billItem.DocType = docType
@@ -619,7 +624,7 @@ FROM    tblEwayBill where InvID =" & InvId & ""
                             billItem.FromAddr1 = mCompanyAddr1
                             billItem.FromAddr2 = mCompanyAddr2
                             billItem.FromPlace = mCompanyPlace
-                            billItem.FromPincode = fromPincode
+                            billItem.FromPincode = If(fromPincode = "", mCompanyPincode, fromPincode)
                             billItem.FromStatecode = Trim(mCompanyStatecode)
                             billItem.ActualFromStatecode = Trim(mCompanyStatecode)
                             ' Consignee GSTIN and address come from tblEwayBill here, while the
@@ -707,7 +712,10 @@ FROM    tblEwayBill where InvID =" & InvId & ""
                     End If
                     ' Overwrites any existing file of the same name.
                     File.WriteAllText("C:\RALNEZOData\EwayBillJSON\" & strFileNmae & ".json", response.ToString())
-                    Process.Start("C:\RALNEZOData\EwayBillJSON\")
+                    Try
+                        Process.Start("C:\RALNEZOData\EwayBillJSON\")
+                    Catch ex As Exception
+                    End Try
                 ElseIf TrType = "Save" Then
                     Dim request As HttpWebRequest = DirectCast(WebRequest.Create(Url), HttpWebRequest)
                     request.Method = "POST"
@@ -742,7 +750,7 @@ FROM    tblEwayBill where InvID =" & InvId & ""
                 End If
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 

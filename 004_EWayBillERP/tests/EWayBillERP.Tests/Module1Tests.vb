@@ -54,9 +54,11 @@ Public Class Module1Tests
     <InlineData("Generateæ127.0.0.1,14330æErpæ10xææERP")>
     <InlineData("Generateæ127.0.0.1,14330")>
     <InlineData("Generateæ127.0.0.1,1æErpæ101ææERP")>
-    Public Sub MalformedArgumentOrUnreachableServerEndsSilently(argument As String)
+    <InlineData("Saveæ127.0.0.1,14330æErpæ101æhttp://127.0.0.1:5080/ewaybill~cid~wrong~32AAACR1234A1Z5æERP")>
+    Public Sub MalformedArgumentUnreachableServerOrRefusedSaveShowsTheError(argument As String)
         Module1.main({argument})
         Assert.False(Directory.Exists(Folder))
+        Assert.NotEmpty(closer.Seen)
     End Sub
 
     <Fact>
@@ -83,7 +85,7 @@ Public Class Module1Tests
         Dim b = Bill("EWayBill.json")
         Assert.Equal({"INV/102", "CHL", "07/03/2024", "29BBBCS5678B1Z2", "Ship Street 4", "Mysuru"},
                      {b.DocNo, b.DocType, b.DocDate, b.toGstin, b.toAddr1, b.toPlace})
-        Assert.Equal({570001, 140, 2523}, {b.toPincode, b.tranDistance, b.mainHsnCode})
+        Assert.Equal({570001, 140, 2523, 1}, {b.toPincode, b.tranDistance, b.mainHsnCode, b.transMode})
         Assert.Equal({500D, 10D, 600D}, {b.totalValue, b.OthVal, b.totInvValue})
         Assert.Equal("Cement Bag", Assert.Single(b.ItemList).ProductName)
     End Sub
@@ -101,6 +103,19 @@ Public Class Module1Tests
         Dim b = Bill("EWayBill103.json")
         Assert.Equal({1, 0}, {b.transMode, b.tranDistance})
         Assert.Equal({"R", "", "", "", ""}, {b.VehicleType, b.transporterName, b.transDocNo, b.transDocDate, b.toPlace})
+    End Sub
+
+    ' 105 and 107 have no tblEwayBill row; 106's has a NULL consignee pincode.
+    <Theory>
+    <InlineData("105ææERP", "EWayBill105.json", 0)>
+    <InlineData("106ææERP", "EWayBill106.json", 1)>
+    <InlineData("107", "EWayBill.json", 0)>
+    Public Sub MissingEWayBillRowOrPincodeStillWritesTheBill(argument As String, fileName As String, subSupplyType As Integer)
+        Module1.main({"Generate" & Server & argument})
+
+        Dim b = Bill(fileName)
+        Assert.Equal({subSupplyType, 0}, {b.SubSupplyType, b.toPincode})
+        Assert.Empty(closer.Seen)
     End Sub
 
     <Fact>
