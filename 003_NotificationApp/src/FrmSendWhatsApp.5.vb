@@ -147,9 +147,9 @@ Partial Public Class FrmSendWhatsApp
         PGGroupList.Style = ProgressBarStyle.Marquee
         ' Lets the marquee paint before the blocking Get_GroupList call.
         Application.DoEvents()
-        Dim GroupList As String = ClsNotificationApp_I.Get_GroupList
 
         Try
+            Dim GroupList As String = ClsNotificationApp_I.Get_GroupList
             Dim DtResult As New DataTable
             ConvertJsonToDataTable(GroupList.Trim, DtResult,,,, True, False, "")
             Dim DtRowCol(0) As DataRow
@@ -185,7 +185,9 @@ Partial Public Class FrmSendWhatsApp
                     DGV_GroupList.Columns("responsetime").Visible = False
                 End If
 
-                ' The click on this column is handled in DGV_GroupList_CellContentClick.
+                ' The click on this column is handled in DGV_GroupList_CellContentClick. A reload
+                ' replaces the column that the previous load added.
+                If DGV_GroupList.Columns.Contains("MobileNo") Then DGV_GroupList.Columns.Remove("MobileNo")
                 Dim ColBtnMobileNo As New DataGridViewButtonColumn
                 ColBtnMobileNo.Name = "MobileNo"
                 DGV_GroupList.Columns.Add(ColBtnMobileNo)
@@ -219,6 +221,7 @@ Partial Public Class FrmSendWhatsApp
                     MobileNoList.BtnSelect.Visible = False
                     MobileNoList.BtnCopyAllNumbers.Visible = True
                     MobileNoList.ShowDialog()
+                    MobileNoList.Dispose()
                 End If
             End If
         End If
@@ -227,11 +230,19 @@ Partial Public Class FrmSendWhatsApp
     Private Sub BtnCopyAllGroupId_Click(sender As Object, e As EventArgs) Handles BtnCopyAllGroupId.Click
         ' Copies every cell, including the MobileNo button column.
         DGV_GroupList.SelectAll()
-        Clipboard.SetDataObject(DGV_GroupList.GetClipboardContent)
+        If DGV_GroupList.GetClipboardContent Is Nothing Then
+            MsgBox("No Data Found...!!!")
+        Else
+            Clipboard.SetDataObject(DGV_GroupList.GetClipboardContent)
+        End If
     End Sub
 
     Private Sub BtnCopySelectedGroupId_Click(sender As Object, e As EventArgs) Handles BtnCopySelectedGroupId.Click
-        Clipboard.SetDataObject(DGV_GroupList.GetClipboardContent)
+        If DGV_GroupList.GetClipboardContent Is Nothing Then
+            MsgBox("No Data Found...!!!")
+        Else
+            Clipboard.SetDataObject(DGV_GroupList.GetClipboardContent)
+        End If
     End Sub
 
     ''' <summary>
@@ -341,8 +352,9 @@ Partial Public Class FrmSendWhatsApp
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
-            ' Runs on cancel, success and error alike. Any other exception ends the run without a
+            ' Runs on cancel, success and error alike. Any other exception ends the run with its
             ' message. The bar goes back to Marquee for its next use.
             PGText.Visible = False
             PGText.Style = ProgressBarStyle.Marquee
@@ -457,7 +469,7 @@ Partial Public Class FrmSendWhatsApp
 
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         Finally
             PGFILE.Visible = False
             PGFILE.Style = ProgressBarStyle.Marquee

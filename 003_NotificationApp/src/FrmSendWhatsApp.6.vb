@@ -242,6 +242,7 @@ Partial Public Class FrmSendWhatsApp
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
             PGContact.Visible = False
             PGContact.Style = ProgressBarStyle.Marquee
@@ -352,6 +353,7 @@ Partial Public Class FrmSendWhatsApp
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
             PGLocation.Visible = False
             PGLocation.Style = ProgressBarStyle.Marquee
@@ -419,8 +421,10 @@ Partial Public Class FrmSendWhatsApp
                 ' When the instance is not linked, the "data" field is treated as an image
                 ' address, and that image is downloaded and shown as the QR code.
                 Dim bytes As Byte() = wc.DownloadData(Dr("data").ToString)
+                wc.Dispose()
                 Dim ms As MemoryStream = New MemoryStream(bytes)
                 Dim profile_image As Bitmap = CType(Image.FromStream(ms), Bitmap)
+                If PB_QRCode.Image IsNot Nothing Then PB_QRCode.Image.Dispose()
                 PB_QRCode.Image = profile_image
 
                 ' Polling starts only if it is not already running. The first tick is skipped

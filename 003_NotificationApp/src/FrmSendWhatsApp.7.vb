@@ -165,12 +165,20 @@ Partial Public Class FrmSendWhatsApp
         ' GetClipboardContent returns only selected cells, so everything is selected first. The
         ' grid's selection is left changed afterwards.
         DGV_DeliveryReport.SelectAll()
-        My.Computer.Clipboard.SetDataObject(DGV_DeliveryReport.GetClipboardContent())
+        If DGV_DeliveryReport.GetClipboardContent() Is Nothing Then
+            MsgBox("No Data Found...!!!")
+        Else
+            My.Computer.Clipboard.SetDataObject(DGV_DeliveryReport.GetClipboardContent())
+        End If
     End Sub
 
     Private Sub BtnCopy_ReadInbox_Click(sender As Object, e As EventArgs) Handles BtnCopy_ReadInbox.Click
         Dgv_Inbox.SelectAll()
-        My.Computer.Clipboard.SetDataObject(Dgv_Inbox.GetClipboardContent())
+        If Dgv_Inbox.GetClipboardContent() Is Nothing Then
+            MsgBox("No Data Found...!!!")
+        Else
+            My.Computer.Clipboard.SetDataObject(Dgv_Inbox.GetClipboardContent())
+        End If
     End Sub
 
     Private Sub BtnImportFromContact_Click(sender As Object, e As EventArgs) Handles BtnImportFromContact.Click
@@ -421,6 +429,7 @@ Partial Public Class FrmSendWhatsApp
 
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
             ' Runs even after a failure partway through, so the tag combos still list any letter
             ' columns created before the error.

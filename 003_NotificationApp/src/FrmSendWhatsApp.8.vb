@@ -16,6 +16,7 @@ Partial Public Class FrmSendWhatsApp
             Else
                 If Dt_BulkSend_Files.Rows.Count > 1 Then
                     MsgBox("Only Single File Allowed In QuickReply Button")
+                    Exit Sub
                 End If
                 If TxtBulkSend_Text.Text = "" Then
                     MsgBox("Please Enter Text...")

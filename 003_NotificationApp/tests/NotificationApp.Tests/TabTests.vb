@@ -41,8 +41,11 @@ Public Class TabTests
                            ElseIf TypeOf F Is FrmSendWhatsApp And Not Started Then
                                Started = True
                                F.BeginInvoke(New Action(Sub()
-                                                            Job(DirectCast(F, FrmSendWhatsApp))
-                                                            Done = True
+                                                            Try
+                                                                Job(DirectCast(F, FrmSendWhatsApp))
+                                                            Finally
+                                                                Done = True
+                                                            End Try
                                                         End Sub))
                            Else
                                Return TypeOf F Is FrmSendWhatsApp And Not Done
@@ -155,6 +158,19 @@ Public Class TabTests
     End Sub
 
     <Fact>
+    Public Sub ImportOfALockedFileTellsTheUser()
+        Dim Contacts As String = Csv("919866666666,Ravi")
+        Using Lock As New FileStream(Contacts, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+            Run(Sub(W)
+                    W.TabControl.SelectedTab = W.TP_BulkSend
+                    ClickChoosing(W.BtnImportFromExcel, Contacts)
+                End Sub)
+        End Using
+
+        Assert.Contains(Boxes.Seen, Function(S) S.Contains(Contacts))
+    End Sub
+
+    <Fact>
     Public Sub GroupsAndTheirMembersIntoTheBulkList()
         Dim Numbers As List(Of String) = Nothing
         Run(Sub(W)
@@ -223,6 +239,18 @@ Public Class TabTests
             End Sub)
 
         Assert.Null(Report)
+        Assert.Equal({"No Data Found...!!!", "No Data Found...!!!"}, Boxes.Seen.Where(Function(S) S <> "Notification Services"))
+    End Sub
+
+    <Fact>
+    Public Sub CopyingAnEmptyReportOrInboxSaysNoDataFound()
+        Run(Sub(W)
+                W.TabControl.SelectedTab = W.TP_DeliveryReport
+                W.BtnCopy_DeliveryReport.PerformClick()
+                W.TabControl.SelectedTab = W.TP_Inbox
+                W.BtnCopy_ReadInbox.PerformClick()
+            End Sub)
+
         Assert.Equal({"No Data Found...!!!", "No Data Found...!!!"}, Boxes.Seen.Where(Function(S) S <> "Notification Services"))
     End Sub
 
