@@ -32,21 +32,21 @@ Partial Public Class FrmSendWhatsApp
             End If
 
             PGText.Visible = True
-            ' ApiResult and BGProcessCompleted are shared by every send on this form. They are
-            ' reset before each worker starts so a response or completion flag left by an earlier
-            ' send is not read as this one's.
-            ApiResult = ""
-            BGProcessCompleted = False
+            ' Each send hands its worker a reply slot of its own and waits for that worker alone,
+            ' so a send started on another tab during the wait below neither ends this wait nor
+            ' replaces this reply. The slot stays Nothing if the worker fails.
+            Dim Reply(0) As String
             ' BackgroundWorker.RunWorkerAsync throws InvalidOperationException if this worker is
             ' still busy. DoEvents lets clicks through while a send runs, so a second click can
             ' reach this point, and the Catch below shows that message.
-            BGText.RunWorkerAsync()
+            BGText.RunWorkerAsync(Reply)
             ' Busy-waits on the UI thread, pumping messages with Application.DoEvents so the
-            ' progress bar repaints and the form stays responsive. The loop ends only when the
-            ' worker sets BGProcessCompleted; until then this handler never returns.
+            ' progress bar repaints and the form stays responsive. The loop ends when the worker
+            ' has finished, whether its work returned or threw.
             Do
                 Application.DoEvents()
-            Loop Until BGProcessCompleted
+            Loop While BGText.IsBusy
+            ApiResult = Reply(0)
             PGText.Visible = False
 
             ' Success is a case-insensitive substring search for "status:success" anywhere in the
@@ -224,12 +224,12 @@ Partial Public Class FrmSendWhatsApp
             End If
 
             PGFILE.Visible = True
-            ApiResult = ""
-            BGProcessCompleted = False
-            BGFILE.RunWorkerAsync()
+            Dim Reply(0) As String
+            BGFILE.RunWorkerAsync(Reply)
             Do
                 Application.DoEvents()
-            Loop Until BGProcessCompleted
+            Loop While BGFILE.IsBusy
+            ApiResult = Reply(0)
             PGFILE.Visible = False
 
             If InStr(ApiResult, "status:success", CompareMethod.Text) > 0 Then
@@ -280,12 +280,12 @@ Partial Public Class FrmSendWhatsApp
             End If
 
             PGFileText.Visible = True
-            ApiResult = ""
-            BGProcessCompleted = False
-            BGFileText.RunWorkerAsync()
+            Dim Reply(0) As String
+            BGFileText.RunWorkerAsync(Reply)
             Do
                 Application.DoEvents()
-            Loop Until BGProcessCompleted
+            Loop While BGFileText.IsBusy
+            ApiResult = Reply(0)
             PGFileText.Visible = False
 
             If InStr(ApiResult, "status:success", CompareMethod.Text) > 0 Then
@@ -299,7 +299,7 @@ Partial Public Class FrmSendWhatsApp
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
-            PGFILE.Visible = False
+            PGFileText.Visible = False
         End Try
     End Sub
 

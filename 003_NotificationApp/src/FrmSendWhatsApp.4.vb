@@ -26,17 +26,16 @@ Partial Public Class FrmSendWhatsApp
                 Exit Sub
             End If
             PGContact.Visible = True
-            ' Both must be reset before starting the worker. Otherwise the wait loop would see
-            ' True from the previous send and exit before this one finishes.
-            ApiResult = ""
-            BGProcessCompleted = False
+            ' As in the text send, the worker fills this send's own reply slot.
+            Dim Reply(0) As String
             'Send Contact
-            BGContact.RunWorkerAsync()
+            BGContact.RunWorkerAsync(Reply)
             ' DoEvents keeps the form painting while the worker runs. The handler does not
-            ' continue until DoWork sets the shared flag.
+            ' continue until this worker has finished, whether its work returned or threw.
             Do
                 Application.DoEvents()
-            Loop Until BGProcessCompleted = True
+            Loop While BGContact.IsBusy
+            ApiResult = Reply(0)
             PGContact.Visible = False
 
             ' Success is a case-insensitive search for "status:success" anywhere in the reply. Any
@@ -79,13 +78,13 @@ Partial Public Class FrmSendWhatsApp
                 Exit Sub
             End If
             PGLocation.Visible = True
-            ApiResult = ""
-            BGProcessCompleted = False
+            Dim Reply(0) As String
             'Send Location
-            BGLocation.RunWorkerAsync()
+            BGLocation.RunWorkerAsync(Reply)
             Do
                 Application.DoEvents()
-            Loop Until BGProcessCompleted = True
+            Loop While BGLocation.IsBusy
+            ApiResult = Reply(0)
             PGLocation.Visible = False
 
             If InStr(ApiResult, "status:success", CompareMethod.Text) > 0 Then
@@ -168,24 +167,18 @@ Partial Public Class FrmSendWhatsApp
 
     Private Sub BGText_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BGText.DoWork
         'Send Text Message to mobile no.
-        ApiResult = ClsNotificationApp_I.SendText(TxtNumber.Text, TxtText.Text, "", "")
-
-        ' The flag is set last, so ApiResult already holds the reply when the waiting handler
-        ' reads it.
-        BGProcessCompleted = True
+        ' The reply goes into the slot the click handler passed as the argument.
+        e.Argument(0) = ClsNotificationApp_I.SendText(TxtNumber.Text, TxtText.Text, "", "")
     End Sub
 
     Private Sub BGFILE_DoWork(sender As Object, e As DoWorkEventArgs) Handles BGFILE.DoWork
         'Send File
-        ApiResult = ClsNotificationApp_I.SendFile(TxtNumber_FILE.Text, TxtFile_FILE.Text, "", "")
-
-        BGProcessCompleted = True
+        e.Argument(0) = ClsNotificationApp_I.SendFile(TxtNumber_FILE.Text, TxtFile_FILE.Text, "", "")
     End Sub
 
     Private Sub BGFILEText_DoWork(sender As Object, e As DoWorkEventArgs) Handles BGFileText.DoWork
         'Send File With Text
-        ApiResult = ClsNotificationApp_I.SendFileWithText(TxtNumber_FILEText.Text, TxtFile_FILEText.Text, TxtFileText.Text, "", "")
-        BGProcessCompleted = True
+        e.Argument(0) = ClsNotificationApp_I.SendFileWithText(TxtNumber_FILEText.Text, TxtFile_FILEText.Text, TxtFileText.Text, "", "")
     End Sub
 
     Private Sub BGExcel_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BGExcel.DoWork
@@ -196,14 +189,12 @@ Partial Public Class FrmSendWhatsApp
     Private Sub BGContact_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BGContact.DoWork
 
         'Send Contact
-        ApiResult = ClsNotificationApp_I.SendContact(TxtNumber_Contact.Text, TxtContactName.Text, TxtContactNumber.Text, "", "")
-        BGProcessCompleted = True
+        e.Argument(0) = ClsNotificationApp_I.SendContact(TxtNumber_Contact.Text, TxtContactName.Text, TxtContactNumber.Text, "", "")
     End Sub
 
     Private Sub BGLocation_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BGLocation.DoWork
         'Send Location
-        ApiResult = ClsNotificationApp_I.SendLocation(TxtNumber_Location.Text, TxtLatitude.Text, TxtLongitude.Text, TxtLocationName.Text, TxtLocationAddress.Text, TxtLocationURL.Text, "", "", "")
-        BGProcessCompleted = True
+        e.Argument(0) = ClsNotificationApp_I.SendLocation(TxtNumber_Location.Text, TxtLatitude.Text, TxtLongitude.Text, TxtLocationName.Text, TxtLocationAddress.Text, TxtLocationURL.Text, "", "", "")
     End Sub
 
     Private Sub BtnAbout_Click(sender As Object, e As EventArgs)
@@ -483,7 +474,7 @@ Partial Public Class FrmSendWhatsApp
                     dc.Visible = False
                 End If
             Next
-            Dgv_Inbox.Columns("DateStamp").DefaultCellStyle.Format = "dd-MM-yyyy hh:mm"
+            Dgv_Inbox.Columns("DateStamp").DefaultCellStyle.Format = "dd-MM-yyyy HH:mm"
             Dgv_Inbox.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
             Dgv_Inbox.Columns("DateStamp").Width = 120
             Dgv_Inbox.Columns("Phone").Width = 120

@@ -370,11 +370,14 @@ Module Module1
                         ' The path prefix is joined without a separator, so it must end with one.
                         ' One file per day is appended to, and times use a 12-hour clock with
                         ' AM/PM.
+                        ' Commands with three arguments (LOGOUT, QUEUECOUNT, GET_WEBHOOK) log empty
+                        ' fields for Arg(3) and Arg(4).
+                        If Arg.Length < 5 Then ReDim Preserve Arg(4)
                         Dim LogSw As New System.IO.StreamWriter(ClsNotificationApp_I.WriteLogFilePath__ForCommandLineOnly + "NotificationApp_Log_" & Format(Now(), "ddMMyyyy") & ".txt", True)
                         If Arg.Length > 5 Then
-                            LogSw.WriteLine(Format(Now(), "yyyy-MM-dd hh:mm tt | ") & Arg(3).ToString & " | " & Arg(4) & " | " & Arg(5) & " | Result: " & ResultSt)
+                            LogSw.WriteLine(Format(Now(), "yyyy-MM-dd hh:mm tt | ") & Arg(3) & " | " & Arg(4) & " | " & Arg(5) & " | Result: " & ResultSt)
                         Else
-                            LogSw.WriteLine(Format(Now(), "yyyy-MM-dd hh:mm tt | ") & Arg(3).ToString & " | " & Arg(4) & " | Result: " & ResultSt)
+                            LogSw.WriteLine(Format(Now(), "yyyy-MM-dd hh:mm tt | ") & Arg(3) & " | " & Arg(4) & " | Result: " & ResultSt)
                         End If
 
                         LogSw.Flush()
@@ -397,21 +400,24 @@ Module Module1
             End If
 
         Catch ex As Exception
-            ' Errors from any command land here, and the message names Arg(3) as the target.
-            If Arg IsNot Nothing AndAlso Arg.Length > 0 Then
+            ' Errors from any command land here, and the message names Arg(3) as the target (empty
+            ' when missing). A lone argument gets the plain error box below.
+            If Arg IsNot Nothing AndAlso Arg.Length > 1 Then
+                If Arg.Length < 5 Then ReDim Preserve Arg(4)
                 If Arg(1) = "1" Or Arg(1).ToUpper = "Y" Then
                     MsgBox("Sending WhatsApp On " & Arg(3) & vbNewLine & "Error: " & ex.Message, vbCritical, "WhatsApp Sending")
                 End If
 
                 ' Because And binds tighter than Or here, "X" does not stop this error log. Error
-                ' lines carry no timestamp.
-                If Arg(1) <> "1" And Arg(1).ToUpper <> "Y" Or ClsNotificationApp_I.WriteLogInFile__ForCommandLineOnly = True Then
+                ' lines carry no timestamp. When no client was made (fewer than three arguments), Arg(1)
+                ' alone decides.
+                If Arg(1) <> "1" And Arg(1).ToUpper <> "Y" OrElse ClsNotificationApp_I IsNot Nothing AndAlso ClsNotificationApp_I.WriteLogInFile__ForCommandLineOnly = True Then
                     Try
                         Dim LogSw As New System.IO.StreamWriter(ClsNotificationApp_I.WriteLogFilePath__ForCommandLineOnly + "NotificationApp_Log_" & Format(Now(), "ddMMyyyy") & ".txt", True)
                         If Arg.Length > 5 Then
-                            LogSw.WriteLine(Arg(3).ToString & " | " & Arg(4) & " | " & Arg(5) & " | Result: " & ex.Message)
+                            LogSw.WriteLine(Arg(3) & " | " & Arg(4) & " | " & Arg(5) & " | Result: " & ex.Message)
                         Else
-                            LogSw.WriteLine(Arg(3).ToString & " | " & Arg(4) & " | Result: " & ex.Message)
+                            LogSw.WriteLine(Arg(3) & " | " & Arg(4) & " | Result: " & ex.Message)
                         End If
                         LogSw.Flush()
                         LogSw.Close()

@@ -193,6 +193,21 @@ Public Class Module1Tests
     End Sub
 
     <Fact>
+    Public Sub ShortArgumentListsEndInABoxOrLogLineNotACrash()
+        Dim Token As String = Svc.NewAccount()
+        ClsNotificationApp_I = Nothing
+        Module1.Main({"BALANCE", "0"})
+        Module1.Main({"QRCODE", "Y", "NOSUCH"})
+        Module1.Main({"QRCODE"})
+        Module1.Main({"QUEUECOUNT", "0", Token})
+
+        Assert.StartsWith("Sending WhatsApp On " & vbNewLine & "Error: ", Boxes.Seen(0))
+        Assert.Equal("Index was outside the bounds of the array.", Boxes.Seen(1))
+        Assert.Equal(2, Boxes.Seen.Count)
+        Assert.Matches("^\d{4}-\d\d-\d\d \d\d:\d\d [AP]M \|  \|  \| Result: \{status:success,message:Queue count,data:0", LogLines.Single())
+    End Sub
+
+    <Fact>
     Public Sub ArrayClosingTheObjectKeepsItsRows()
         Dim Dt As New DataTable
         ConvertJsonToDataTable("{""a"":1,""items"":[{""b"":2},{""b"":3}]}", Dt, Nothing, "", 0, True)

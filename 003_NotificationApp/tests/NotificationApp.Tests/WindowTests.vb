@@ -1,6 +1,7 @@
 ''' <summary>
 ''' The windows Module1 opens with no arguments: the sign-in, FrmSendWhatsApp's sign-out and
-''' password gate, and the bulk file-with-text send, each answered as a user would.
+''' password gate, the waits of the single sends and the bulk file-with-text send, each answered
+''' as a user would.
 ''' </summary>
 <Collection("StandIns")>
 Public Class WindowTests
@@ -8,6 +9,7 @@ Public Class WindowTests
     Private ReadOnly Svc As StandIns
     Private ReadOnly Boxes As New Closer
     Private ReadOnly Source As String = Application.StartupPath & "\SourceObject.dll"
+    Private ReadOnly NotifyLib As String = Application.StartupPath & "\Notify.Lib"
 
     Public Sub New(Svc As StandIns)
         Me.Svc = Svc
@@ -18,6 +20,7 @@ Public Class WindowTests
     Public Sub Dispose() Implements IDisposable.Dispose
         Boxes.Dispose()
         File.Delete(Source)
+        File.Delete(NotifyLib)
     End Sub
 
     <Fact>
@@ -100,6 +103,60 @@ Public Class WindowTests
 
         Assert.Contains("Invalid Password.", Boxes.Seen)
         Assert.False(TabsAfter)
+    End Sub
+
+    ''' <summary>
+    ''' A file-with-text send clicked while a text send waits, then contact and location sends whose
+    ''' workers throw (no client): each box tells its own send's reply, and no wait outlives its worker.
+    ''' </summary>
+    <Fact>
+    Public Sub EachSingleSendWaitsForItsOwnWorker()
+        Dim Big As String = Path.Combine(Svc.DataDir, "big.bin")
+        File.WriteAllBytes(Big, New Byte(20000000) {})
+        File.WriteAllLines(NotifyLib, {"ShowTabList-SendMessage,SendFileWithText,Contact,Location", "FtpURL-ftp://127.0.0.1:2121", "FtpUserName-ftpuser", "FtpPassword-ftppass", "FtpFolderPath-http://127.0.0.1:5080/userdata"})
+        ClsNotificationApp_I = New notificationDll.ClsNotificationApp(Svc.NewAccount())
+        Dim Started As Boolean = False, Done As Boolean = False, Deadline As Date = Now.AddSeconds(15)
+        Boxes.OnForm = Function(F)
+                           Dim W As FrmSendWhatsApp = TryCast(F, FrmSendWhatsApp)
+                           If W Is Nothing Then Return False
+                           ' A wait still running at the deadline is let go, so that the test fails instead of hanging.
+                           If Now > Deadline Then W.GetType().GetField("BGProcessCompleted", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(W, True)
+                           If Started Then Return Not Done
+                           Started = True
+                           W.BeginInvoke(New Action(Sub()
+                                                        W.TabControl.SelectedTab = W.TP_SendFileWithText
+                                                        W.TxtNumber_FILEText.Text = "919876543210"
+                                                        W.TxtFile_FILEText.Text = Big
+                                                        W.TabControl.SelectedTab = W.TP_SendMessage
+                                                        W.TxtNumber.Text = "91987654321a"
+                                                        W.TxtText.Text = "Hi"
+                                                        W.BeginInvoke(New Action(Sub()
+                                                                                     W.TabControl.SelectedTab = W.TP_SendFileWithText
+                                                                                     W.BtnSendFILEText.PerformClick()
+                                                                                 End Sub))
+                                                        W.BtnSendText.PerformClick()
+                                                        ClsNotificationApp_I = Nothing
+                                                        W.TabControl.SelectedTab = W.TP_Contact
+                                                        W.TxtNumber_Contact.Text = "919876543210"
+                                                        W.TxtContactName.Text = "Ravi"
+                                                        W.TxtContactNumber.Text = "919811111111"
+                                                        W.BtnSendContact.PerformClick()
+                                                        W.TabControl.SelectedTab = W.TP_Location
+                                                        W.TxtNumber_Location.Text = "919876543210"
+                                                        W.TxtLatitude.Text = "12.97"
+                                                        W.TxtLongitude.Text = "77.59"
+                                                        W.BtnSendLocation.PerformClick()
+                                                        Done = True
+                                                    End Sub))
+                           Return True
+                       End Function
+        Using W As New FrmSendWhatsApp
+            W.ShowDialog()
+        End Using
+
+        Assert.True(Now < Deadline)
+        Assert.Equal({"File Sent.", "Message Sending Fail." & vbCrLf & "Result: {status:error,message:Invalid phone number 91987654321a}",
+                      "Contact Sending Fail." & vbCrLf & "Result: ", "Location Sending Fail." & vbCrLf & "Result: "}, Boxes.Seen.Where(Function(S) S <> "Notification Services"))
     End Sub
 
     <Fact>
