@@ -207,7 +207,7 @@ namespace MessagingApp
                 FileInfo fileInfo = new FileInfo(filePath);
                 excelPackage.SaveAs(fileInfo);
             }
-            DialogResult result = MessageBox.Show("Data exported successfully to: " + filePath, "Export Complete", MessageBoxButtons.OK, MessageBoxIcon.Information);
+            DialogResult result = MessageBox.Show("Data exported successfully to: " + filePath + "\n\nClear the list?", "Export Complete", MessageBoxButtons.YesNo, MessageBoxIcon.Information);
             if (result == DialogResult.Yes)
             {
                 // Clear the DataGridView

@@ -89,12 +89,15 @@ namespace MessagingApp
 
         private void btnImoji_Click(object sender, EventArgs e)
         {
-            frmWeb frmWeb = new frmWeb();
-            frmWeb.ShowDialog();
+            using (frmWeb frmWeb = new frmWeb())
+            {
+                frmWeb.ShowDialog();
+            }
         }
         /// <summary>
         /// Toggles "*" around the selection. If the selection already starts and ends with "*", one
-        /// character is removed from each end. With no selection nothing happens.
+        /// character is removed from each end; a lone "*" is wrapped. With no selection nothing
+        /// happens.
         /// </summary>
         private void btnBold_Click(object sender, EventArgs e)
         {
@@ -107,7 +110,7 @@ namespace MessagingApp
             {
                 // If text is selected, toggle "*" around the selected text
                 string selectedText = txtMessage.SelectedText;
-                if (selectedText.StartsWith("*") && selectedText.EndsWith("*"))
+                if (selectedText.Length > 1 && selectedText.StartsWith("*") && selectedText.EndsWith("*"))
                 {
                     // Remove the asterisks if they are already applied
                     string updatedText = selectedText.Substring(1, selectedText.Length - 2);
@@ -139,7 +142,7 @@ namespace MessagingApp
             {
                 // If text is selected, toggle "_" around the selected text
                 string selectedText = txtMessage.SelectedText;
-                if (selectedText.StartsWith("_") && selectedText.EndsWith("_"))
+                if (selectedText.Length > 1 && selectedText.StartsWith("_") && selectedText.EndsWith("_"))
                 {
                     // Remove the italic markers if they are already applied
                     string updatedText = selectedText.Substring(1, selectedText.Length - 2);

@@ -399,7 +399,7 @@ namespace MessagingApp
 
         /// <summary>
         /// Uses a fixed estimate of 5 s per contact, with a 1 s tick. A new Timer is created and
-        /// wired to Timer_Tick on every call.
+        /// wired to Timer_Tick on every call, and the previous one is disposed.
         /// </summary>
         private void StartTimer(int contactCount)
         {
@@ -409,6 +409,7 @@ namespace MessagingApp
             remainingTime = TimeSpan.FromSeconds(totalSeconds);
             lblExpectedTime.Text = $"Expected Time = {remainingTime:hh\\:mm\\:ss}";
 
+            timer?.Dispose();
             timer = new System.Windows.Forms.Timer();
             timer.Interval = 1000;
             timer.Tick += Timer_Tick;
@@ -581,6 +582,13 @@ namespace MessagingApp
                     System.Threading.Thread.Sleep(3000);
                 }
             }
+            catch (WebDriverTimeoutException)
+            {
+                // A page element that did not appear in time says nothing about the number.
+                dgvStatus.Rows[r].DefaultCellStyle.ForeColor = Color.Red;
+                dgvStatus.Rows[r].Cells["ColumnStatus"].Value = "Pending";
+                PendingCount++;
+            }
             catch (Exception)
             {
                 dgvStatus.Rows[r].DefaultCellStyle.ForeColor = Color.Red;
@@ -606,41 +614,49 @@ namespace MessagingApp
 
             OpenFileDialog openFileDialog = new OpenFileDialog
             {
-                Filter = "Excel Files|*.xls;*.xlsx",
+                Filter = "Excel Files|*.xlsx",
                 Title = "Select an Excel File"
             };
 
             if (openFileDialog.ShowDialog() == DialogResult.OK)
             {
                 FileInfo fileInfo = new FileInfo(openFileDialog.FileName);
-                using (ExcelPackage package = new ExcelPackage(fileInfo))
+                try
                 {
-                    // Only the first worksheet is read. Column A is the name and column B the
-                    // mobile number, starting at row 1, so a header row is imported as a contact.
-                    ExcelWorksheet worksheet = package.Workbook.Worksheets[0];
+                    using (ExcelPackage package = new ExcelPackage(fileInfo))
+                    {
+                        // Only the first worksheet is read. Column A is the name and column B the
+                        // mobile number, starting at row 1, so a header row is imported as a contact.
+                        ExcelWorksheet worksheet = package.Workbook.Worksheets[0];
 
                     
-                    dgvCustomers.Rows.Clear();
-                    label5.Text = "Numbers to Send ";
-                    // Removing the balance column makes a later send use plain, non-personalized
-                    // text.
-                    if (dgvCustomers.Columns["clnCurrentBalance"] != null)
-                    {
-                        dgvCustomers.Columns.Remove("clnCurrentBalance");
+                        dgvCustomers.Rows.Clear();
+                        label5.Text = "Numbers to Send ";
+                        // Removing the balance column makes a later send use plain, non-personalized
+                        // text.
+                        if (dgvCustomers.Columns["clnCurrentBalance"] != null)
+                        {
+                            dgvCustomers.Columns.Remove("clnCurrentBalance");
+                        }
+
+
+                        for (int row = 1; row <= worksheet.Dimension.Rows; row++)
+                        {
+                            // Text is the cell's displayed value, so the number's cell format decides
+                            // what is sent.
+                            string cellValue1 = worksheet.Cells[row, 1].Text;
+                            string cellValue2 = worksheet.Cells[row, 2].Text;
+
+
+                            dgvCustomers.Rows.Add(cellValue1, cellValue2);
+                            label5.Text = "Numbers to Send = " + dgvCustomers.RowCount.ToString();
+                        }
                     }
-
-
-                    for (int row = 1; row <= worksheet.Dimension.Rows; row++)
-                    {
-                        // Text is the cell's displayed value, so the number's cell format decides
-                        // what is sent.
-                        string cellValue1 = worksheet.Cells[row, 1].Text;
-                        string cellValue2 = worksheet.Cells[row, 2].Text;
-
-
-                        dgvCustomers.Rows.Add(cellValue1, cellValue2);
-                        label5.Text = "Numbers to Send = " + dgvCustomers.RowCount.ToString();
-                    }
+                }
+                catch (Exception ex)
+                {
+                    // EPPlus reads only .xlsx: an older .xls or any other file ends here.
+                    MessageBox.Show("Could not read the Excel file: " + ex.Message);
                 }
             }
         }

@@ -100,6 +100,13 @@ namespace MessagingApp.Tests
                     Assert.Equal(new[] { "+919876543210", "+919123456789" }, Ui.Column(ui.Customers, 1));
                     Assert.Null(ui.Customers.Columns["clnCurrentBalance"]);
 
+                    // A legacy .xls (an OLE compound document) is refused with a box and leaves the list as it was.
+                    ui.FileToPick = Path.Combine(folder, "legacy.xls");
+                    File.WriteAllBytes(ui.FileToPick, new byte[] { 0xD0, 0xCF, 0x11, 0xE0, 0xA1, 0xB1, 0x1A, 0xE1 });
+                    ui.Invoke("btnImport_Click");
+                    Assert.Equal(new[] { "Asha", "Ravi" }, Ui.Column(ui.Customers, 0));
+                    Assert.Equal("", ui.Captions.Last());
+
                     ui.Invoke("btnExport_Click");
                     using (var package = new ExcelPackage(new FileInfo(Path.Combine(downloads, "CustomerData.xlsx"))))
                     {
@@ -193,6 +200,12 @@ namespace MessagingApp.Tests
                 Assert.Equal("Hello _*world*_", text.Text);
                 ui.Invoke("btnItalic_Click");
                 Assert.Equal("Hello *world*", text.Text);
+                text.Text = "a * _ b";
+                text.Select(2, 1);
+                ui.Invoke("btnBold_Click");
+                text.Select(6, 1);
+                ui.Invoke("btnItalic_Click");
+                Assert.Equal("a *** ___ b", text.Text);
 
                 ui.Invoke("btnImoji_Click");
                 Assert.Equal(new[] { "Emoji" }, ui.Captions);

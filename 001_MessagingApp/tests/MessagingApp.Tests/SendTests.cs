@@ -108,6 +108,14 @@ namespace MessagingApp.Tests
                     Assert.Equal(new[] { "919876543210 Hello from the shop", "919123456789 Hello from the shop" }, Sent("WEB1", "web"));
                     Assert.Contains("Summary", ui.Captions);
                     Assert.Empty(Ui.Column(ui.Customers, 1));
+                    // No countdown timer of the send is left ticking.
+                    TimeSpan left = ui.Get<TimeSpan>("remainingTime");
+                    for (int i = 0; i < 15; i++)
+                    {
+                        Application.DoEvents();
+                        Thread.Sleep(100);
+                    }
+                    Assert.Equal(left, ui.Get<TimeSpan>("remainingTime"));
                 }
                 finally
                 {
