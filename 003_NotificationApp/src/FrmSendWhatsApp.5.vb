@@ -230,18 +230,20 @@ Partial Public Class FrmSendWhatsApp
     Private Sub BtnCopyAllGroupId_Click(sender As Object, e As EventArgs) Handles BtnCopyAllGroupId.Click
         ' Copies every cell, including the MobileNo button column.
         DGV_GroupList.SelectAll()
-        If DGV_GroupList.GetClipboardContent Is Nothing Then
+        Dim Content As DataObject = DGV_GroupList.GetClipboardContent
+        If Content Is Nothing Then
             MsgBox("No Data Found...!!!")
         Else
-            Clipboard.SetDataObject(DGV_GroupList.GetClipboardContent)
+            Clipboard.SetDataObject(Content)
         End If
     End Sub
 
     Private Sub BtnCopySelectedGroupId_Click(sender As Object, e As EventArgs) Handles BtnCopySelectedGroupId.Click
-        If DGV_GroupList.GetClipboardContent Is Nothing Then
+        Dim Content As DataObject = DGV_GroupList.GetClipboardContent
+        If Content Is Nothing Then
             MsgBox("No Data Found...!!!")
         Else
-            Clipboard.SetDataObject(DGV_GroupList.GetClipboardContent)
+            Clipboard.SetDataObject(Content)
         End If
     End Sub
 

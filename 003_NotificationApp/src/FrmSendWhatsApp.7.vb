@@ -165,19 +165,21 @@ Partial Public Class FrmSendWhatsApp
         ' GetClipboardContent returns only selected cells, so everything is selected first. The
         ' grid's selection is left changed afterwards.
         DGV_DeliveryReport.SelectAll()
-        If DGV_DeliveryReport.GetClipboardContent() Is Nothing Then
+        Dim Content As DataObject = DGV_DeliveryReport.GetClipboardContent()
+        If Content Is Nothing Then
             MsgBox("No Data Found...!!!")
         Else
-            My.Computer.Clipboard.SetDataObject(DGV_DeliveryReport.GetClipboardContent())
+            My.Computer.Clipboard.SetDataObject(Content)
         End If
     End Sub
 
     Private Sub BtnCopy_ReadInbox_Click(sender As Object, e As EventArgs) Handles BtnCopy_ReadInbox.Click
         Dgv_Inbox.SelectAll()
-        If Dgv_Inbox.GetClipboardContent() Is Nothing Then
+        Dim Content As DataObject = Dgv_Inbox.GetClipboardContent()
+        If Content Is Nothing Then
             MsgBox("No Data Found...!!!")
         Else
-            My.Computer.Clipboard.SetDataObject(Dgv_Inbox.GetClipboardContent())
+            My.Computer.Clipboard.SetDataObject(Content)
         End If
     End Sub
 
