@@ -2,7 +2,6 @@ using System;
 using System.Collections.Generic;
 using System.Diagnostics;
 using Microsoft.VisualBasic;
-using Microsoft.VisualBasic.CompilerServices;
 using System.Drawing;
 using System.Drawing.Imaging;
 using System.IO;
@@ -40,65 +39,62 @@ namespace QRCODEGENERATOR
             }
 
             strSerUpdate = args[0];
-            strSerUpdate = args[0];
 
             // Split string
             string[] parts = strSerUpdate.Split('~');
 
             // At least eight tilde-separated fields are expected; fewer makes the indexing throw.
-            // The second field is read but not used.
-            string A = parts[0].ToString();
-            string B = parts[1].ToString();
-            string C = parts[2].ToString();
-            string D = parts[3].ToString();
-            string E = parts[4].ToString();
-            string F = parts[5].ToString();
-            string G = parts[6].ToString();
-            string H = parts[7].ToString();
-            string K = "com.example.inventorybizconnect";
+            // The second field is not used.
+            string recordType = parts[0];
+            string key = parts[2];
+            string clientId = parts[3];
+            string companyCode = parts[4];
+            string description = parts[5];
+            string id = parts[6];
+            string number = parts[7];
+            string url = "com.example.inventorybizconnect";
 
-            strSerUpdate = A;
+            strSerUpdate = recordType;
 
             // Only records whose first field is "Q" are turned into a QR code; any other first
             // field makes the program exit without output.
             if (strSerUpdate == "Q")
             {
                 var jsonObject = new Dictionary<string, string>();
-                jsonObject.Add("CdKey", C);
-                jsonObject.Add("ClientID", D);
-                jsonObject.Add("companycode", E);
-                jsonObject.Add("Description", F);
-                jsonObject.Add("ID", G);
-                jsonObject.Add("Number", H);
-                jsonObject.Add("url", K);
+                jsonObject.Add("CdKey", key);
+                jsonObject.Add("ClientID", clientId);
+                jsonObject.Add("companycode", companyCode);
+                jsonObject.Add("Description", description);
+                jsonObject.Add("ID", id);
+                jsonObject.Add("Number", number);
+                jsonObject.Add("url", url);
 
                 string jsonString = JsonConvert.SerializeObject(jsonObject);
                 if (jsonString.Length > 0)
                 {
                     // Dropping the first and last characters removes the outer braces, so the
                     // barcode label shows only the key/value pairs.
-                    string message = jsonString.Remove(jsonString.Length - 1, 1);
-                    message = message.Remove(0, 1);
-                    jsonString = message;
+                    jsonString = jsonString.Remove(jsonString.Length - 1, 1);
+                    jsonString = jsonString.Remove(0, 1);
                 }
 
                 BarcodeEncoder encoder = new BarcodeEncoder();
                 encoder.IncludeLabel = true;
                 encoder.CustomLabel = jsonString;
 
-                var my_data = new
+                var registrationData = new
                 {
-                    ID = G,
-                    companycode = E ?? "",
-                    number = H ?? "",
-                    clientid = D ?? "",
-                    key = C.Trim() ?? "",
-                    description = F.Trim() ?? ""
+                    ID = id,
+                    companycode = companyCode,
+                    number,
+                    clientid = clientId,
+                    key = key.Trim(),
+                    description = description.Trim()
                 };
 
                 // The payload is serialised as JSON and URL-encoded so quotes, braces and spaces
                 // survive inside the query string.
-                string jsonData = JsonConvert.SerializeObject(my_data);
+                string jsonData = JsonConvert.SerializeObject(registrationData);
                 string encodedData = HttpUtility.UrlEncode(jsonData);
                 string websiteUrl = "https://inventorybizconnect.example/registration?test=" + encodedData;
 
@@ -125,7 +121,7 @@ namespace QRCODEGENERATOR
 
                     // The file is named after the record's number field, so a second record with
                     // the same number overwrites the earlier image.
-                    string filePath = Path.Combine(savePath, H + ".jpeg");
+                    string filePath = Path.Combine(savePath, number + ".jpeg");
                     image.Save(filePath, ImageFormat.Jpeg);
                     image.Dispose();
 
