@@ -79,7 +79,7 @@ Partial Public Class FrmSendWhatsApp
     ''' state, so both calls end with the same layout. Defaults are set first, and each type then
     ''' overrides them.
     ''' </summary>
-    Private Sub RB_Normal_CheckedChanged(sender As Object, e As EventArgs) Handles RbQuickReply.CheckedChanged, RB_Normal.CheckedChanged, RbList.CheckedChanged, RbLocation.CheckedChanged
+    Private Sub RbMessageType_CheckedChanged(sender As Object, e As EventArgs) Handles RbQuickReply.CheckedChanged, RB_Normal.CheckedChanged, RbList.CheckedChanged, RbLocation.CheckedChanged
         PnFiles.Visible = True
         PnHeader.Visible = False
         PnFooter.Visible = False
@@ -116,7 +116,7 @@ Partial Public Class FrmSendWhatsApp
         End If
         ' This clears every button, call and URL field on each type change. It also resets the
         ' call and URL panels for the current sub-type.
-        RbCallToAction_CheckedChanged(Nothing, Nothing)
+        RbSubType_CheckedChanged(Nothing, Nothing)
         PnQuickReplyButton.Visible = True
 
         ' The List block runs after the sub-type handler because checking RbQuickReply_OnlyButton
@@ -135,7 +135,7 @@ Partial Public Class FrmSendWhatsApp
     ''' Call-to-action allows only button 1; quick reply allows all three. Every text field is
     ''' cleared first, so values typed under one sub-type are never carried into the other.
     ''' </summary>
-    Private Sub RbCallToAction_CheckedChanged(sender As Object, e As EventArgs) Handles RbCallToAction.CheckedChanged, RbQuickReply_OnlyButton.CheckedChanged
+    Private Sub RbSubType_CheckedChanged(sender As Object, e As EventArgs) Handles RbCallToAction.CheckedChanged, RbQuickReply_OnlyButton.CheckedChanged
         TxtButton1.Text = ""
         TxtButton2.Text = ""
         TxtButton3.Text = ""
@@ -244,17 +244,17 @@ Partial Public Class FrmSendWhatsApp
                     LblBulkSend_Contact_Load_Counter.Text = "Loading ..."
                     ' Concatenating True produces the expression "Tik = True", which selects only
                     ' the ticked groups.
-                    Dim row As DataRow() = DtGroupDt.Select("Tik = " & True & " ")
-                    For Each r As DataRow In row
-                        Dim rows As DataRow() = DtGroup.Select("Id = '" & r("ID").ToString() & "' ")
-                        For Each row1 As DataRow In rows
+                    Dim Ticked As DataRow() = DtGroupDt.Select("Tik = " & True & " ")
+                    For Each Group As DataRow In Ticked
+                        Dim Members As DataRow() = DtGroup.Select("Id = '" & Group("ID").ToString() & "' ")
+                        For Each Member As DataRow In Members
                             ' A number already in the recipient list is skipped, so a member of
                             ' several chosen groups is added only once.
-                            If Dt_BulkSend.Select("MobileNo = '" & row1("Unknown").ToString() & "' ").Length = 0 Then
+                            If Dt_BulkSend.Select("MobileNo = '" & Member("Unknown").ToString() & "' ").Length = 0 Then
                                 'Add
                                 Dim dr As DataRow = Dt_BulkSend.NewRow
                                 dr("Select") = True
-                                dr("MobileNo") = row1("Unknown").ToString()
+                                dr("MobileNo") = Member("Unknown").ToString()
                                 dr("Name") = ""
                                 dr("Status") = ""
                                 Dt_BulkSend.Rows.Add(dr)
@@ -292,13 +292,13 @@ Partial Public Class FrmSendWhatsApp
             ' index throws, and the Catch shows "Queue Count: Error".
             If Split(ApiResult, ",").Length > 0 Then
                 If Split(Split(ApiResult, ",")(2), ":").Length > 1 Then
-                    If Split(Split(ApiResult, ",")(2), ":")(0).ToString.ToUpper = "DATA" Then
+                    If Split(Split(ApiResult, ",")(2), ":")(0).ToUpper = "DATA" Then
                         ' Val reads the leading digits only, so "5}" still gives 5.
-                        QueueCount = Val(Split(Split(ApiResult, ",")(2), ":")(1).ToString)
+                        QueueCount = Val(Split(Split(ApiResult, ",")(2), ":")(1))
                         LblQueueCount.Text = "Queue Count: " & QueueCount.ToString
                         ' The cancel button is offered only when the queue holds at least one
                         ' item.
-                        If Val(QueueCount) > 0 Then BtnCancelQueue.Visible = True
+                        If QueueCount > 0 Then BtnCancelQueue.Visible = True
                     End If
                 End If
             End If
@@ -327,15 +327,12 @@ Partial Public Class FrmSendWhatsApp
     Private Sub BtnLoadWebhookURL_Click(sender As Object, e As EventArgs) Handles BtnLoadWebhookURL.Click
         Try
             ApiResult = ClsNotificationApp_I.Get_Webhook
-            Dim Webhook As String = ""
-            Dim Code As Integer = 0
             If Split(ApiResult, ",").Length > 0 Then
                 ' The webhook address is read from the second comma-separated field, whose key
                 ' must be "message".
                 If Split(Split(ApiResult, ",")(1), ":").Length > 1 Then
-                    If Split(Split(ApiResult, ",")(1), ":")(0).ToString.ToUpper = "MESSAGE" Then
-                        Webhook = Split(Split(ApiResult, ",")(1), ":", 2)(1).ToString
-                        TxtWebhookURL.Text = Webhook
+                    If Split(Split(ApiResult, ",")(1), ":")(0).ToUpper = "MESSAGE" Then
+                        TxtWebhookURL.Text = Split(Split(ApiResult, ",")(1), ":", 2)(1)
                     End If
                 End If
             End If
@@ -354,14 +351,11 @@ Partial Public Class FrmSendWhatsApp
                 Exit Sub
             End If
             ApiResult = ClsNotificationApp_I.Set_Webhook(TxtWebhookURL.Text)
-            Dim Webhook As String = ""
-            Dim Code As Integer = 0
             If Split(ApiResult, ",").Length > 0 Then
                 If Split(Split(ApiResult, ",")(1), ":").Length > 1 Then
                     ' The confirmation is shown only when the second field carries the "message"
                     ' key. Any other response passes silently.
-                    If Split(Split(ApiResult, ",")(1), ":")(0).ToString.ToUpper = "MESSAGE" Then
-                        Webhook = Split(Split(ApiResult, ",")(1), ":")(1).ToString
+                    If Split(Split(ApiResult, ",")(1), ":")(0).ToUpper = "MESSAGE" Then
                         MsgBox("Webhook URL Updated.")
                     End If
                 End If

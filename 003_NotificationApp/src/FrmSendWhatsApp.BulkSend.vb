@@ -123,7 +123,7 @@ Partial Public Class FrmSendWhatsApp
             If Dt_BulkSend.Columns.Contains("Button1") = False Then
                 If TxtButton1.Text = "" Then
                     Dt_BulkSend.Columns.Add("Button1")
-                ElseIf Mid(TxtButton1.Text, 1, 1).ToString = "<" And Mid(TxtButton1.Text, Len(TxtButton1.Text), 1) = ">" Then
+                ElseIf Mid(TxtButton1.Text, 1, 1) = "<" And Mid(TxtButton1.Text, Len(TxtButton1.Text), 1) = ">" Then
                     ' This adds an expression column whose expression is the bare column name. For
                     ' example, "<C>" becomes Button1 with expression "C", so each row's Button1
                     ' mirrors its own C value. Every "<" and ">" is removed, not just the outer
@@ -136,7 +136,7 @@ Partial Public Class FrmSendWhatsApp
             If Dt_BulkSend.Columns.Contains("Button2") = False Then
                 If TxtButton2.Text = "" Then
                     Dt_BulkSend.Columns.Add("Button2")
-                ElseIf Mid(TxtButton2.Text, 1, 1).ToString = "<" And Mid(TxtButton2.Text, Len(TxtButton2.Text), 1) = ">" Then
+                ElseIf Mid(TxtButton2.Text, 1, 1) = "<" And Mid(TxtButton2.Text, Len(TxtButton2.Text), 1) = ">" Then
                     Dt_BulkSend.Columns.Add("Button2", GetType(System.String), Replace(Replace(TxtButton2.Text, "<", ""), ">", ""))
                 Else
                     Dt_BulkSend.Columns.Add("Button2")
@@ -145,7 +145,7 @@ Partial Public Class FrmSendWhatsApp
             If Dt_BulkSend.Columns.Contains("Button3") = False Then
                 If TxtButton3.Text = "" Then
                     Dt_BulkSend.Columns.Add("Button3")
-                ElseIf Mid(TxtButton3.Text, 1, 1).ToString = "<" And Mid(TxtButton3.Text, Len(TxtButton3.Text), 1) = ">" Then
+                ElseIf Mid(TxtButton3.Text, 1, 1) = "<" And Mid(TxtButton3.Text, Len(TxtButton3.Text), 1) = ">" Then
                     Dt_BulkSend.Columns.Add("Button3", GetType(System.String), Replace(Replace(TxtButton3.Text, "<", ""), ">", ""))
                 Else
                     Dt_BulkSend.Columns.Add("Button3")
@@ -156,7 +156,7 @@ Partial Public Class FrmSendWhatsApp
             If Dt_BulkSend.Columns.Contains("URL") = False Then
                 If TxtURL.Text = "" Then
                     Dt_BulkSend.Columns.Add("URL")
-                ElseIf Mid(TxtURL.Text, 1, 1).ToString = "<" And Mid(TxtURL.Text, Len(TxtURL.Text), 1) = ">" Then
+                ElseIf Mid(TxtURL.Text, 1, 1) = "<" And Mid(TxtURL.Text, Len(TxtURL.Text), 1) = ">" Then
                     Dt_BulkSend.Columns.Add("URL", GetType(System.String), Replace(Replace(TxtURL.Text, "<", ""), ">", ""))
                 Else
                     Dt_BulkSend.Columns.Add("URL")
@@ -165,7 +165,7 @@ Partial Public Class FrmSendWhatsApp
             If Dt_BulkSend.Columns.Contains("URLText") = False Then
                 If TxtURLText.Text = "" Then
                     Dt_BulkSend.Columns.Add("URLText")
-                ElseIf Mid(TxtURLText.Text, 1, 1).ToString = "<" And Mid(TxtURLText.Text, Len(TxtURLText.Text), 1) = ">" Then
+                ElseIf Mid(TxtURLText.Text, 1, 1) = "<" And Mid(TxtURLText.Text, Len(TxtURLText.Text), 1) = ">" Then
                     Dt_BulkSend.Columns.Add("URLText", GetType(System.String), Replace(Replace(TxtURLText.Text, "<", ""), ">", ""))
                 Else
                     Dt_BulkSend.Columns.Add("URLText")
@@ -175,7 +175,7 @@ Partial Public Class FrmSendWhatsApp
             If Dt_BulkSend.Columns.Contains("CallNo") = False Then
                 If TxtCallNo.Text = "" Then
                     Dt_BulkSend.Columns.Add("CallNo")
-                ElseIf Mid(TxtCallNo.Text, 1, 1).ToString = "<" And Mid(TxtCallNo.Text, Len(TxtCallNo.Text), 1) = ">" Then
+                ElseIf Mid(TxtCallNo.Text, 1, 1) = "<" And Mid(TxtCallNo.Text, Len(TxtCallNo.Text), 1) = ">" Then
                     Dt_BulkSend.Columns.Add("CallNo", GetType(System.String), Replace(Replace(TxtCallNo.Text, "<", ""), ">", ""))
                 Else
                     Dt_BulkSend.Columns.Add("CallNo")
@@ -184,7 +184,7 @@ Partial Public Class FrmSendWhatsApp
             If Dt_BulkSend.Columns.Contains("CallText") = False Then
                 If TxtCallText.Text = "" Then
                     Dt_BulkSend.Columns.Add("CallText")
-                ElseIf Mid(TxtCallText.Text, 1, 1).ToString = "<" And Mid(TxtCallText.Text, Len(TxtCallText.Text), 1) = ">" Then
+                ElseIf Mid(TxtCallText.Text, 1, 1) = "<" And Mid(TxtCallText.Text, Len(TxtCallText.Text), 1) = ">" Then
                     Dt_BulkSend.Columns.Add("CallText", GetType(System.String), Replace(Replace(TxtCallText.Text, "<", ""), ">", ""))
                 Else
                     Dt_BulkSend.Columns.Add("CallText")

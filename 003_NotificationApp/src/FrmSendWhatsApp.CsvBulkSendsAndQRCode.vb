@@ -7,47 +7,47 @@ Partial Public Class FrmSendWhatsApp
 #Region "Send Bulk Text With File"
     Private Sub BtnBulkSendFileWithText_Click(sender As Object, e As EventArgs) Handles BtnBulkSendFileWithText.Click, BtnBulkSendFileWithText_MobileNo.Click
         Try
-            Dim objMSN As New OpenFileDialog
-            objMSN.Filter = "csv File|*.csv|txt File|*.txt"
-            If objMSN.ShowDialog = Windows.Forms.DialogResult.OK Then
+            Dim OpenFile As New OpenFileDialog
+            OpenFile.Filter = "csv File|*.csv|txt File|*.txt"
+            If OpenFile.ShowDialog = Windows.Forms.DialogResult.OK Then
                 Dim MobileNo As String = ""
                 Dim Message As String = ""
                 Dim FileURL As String = ""
 
 
-                Dim MSMQ_MobileNo As New DataTable
-                MSMQ_MobileNo.Columns.Add("MobileNo")
-                MSMQ_MobileNo.Columns.Add("Message")
+                Dim DtMessages As New DataTable
+                DtMessages.Columns.Add("MobileNo")
+                DtMessages.Columns.Add("Message")
                 Dim Bulk_MobileCounter = 0
                 Dim Bulk_ERRORList As String = ""
 
-                Dim MSMQ_Excel As New DataTable
-                Dim kvar = 65
+                Dim DtCsv As New DataTable
+                Dim ColumnCode = 65
 
-                Using parser As New Microsoft.VisualBasic.FileIO.TextFieldParser(objMSN.FileName)
+                Using parser As New Microsoft.VisualBasic.FileIO.TextFieldParser(OpenFile.FileName)
                     parser.TextFieldType = Microsoft.VisualBasic.FileIO.FieldType.Delimited
                     parser.SetDelimiters(",")
                     Do While Not parser.EndOfData
                         Try
-                            Dim MobileRow = parser.ReadFields
+                            Dim Fields = parser.ReadFields
                             ' Each CSV field is stored in a column named by letter from its
                             ' position, starting at Chr(65) "A". For example,
                             ' "9198xxxxxx,Hello,link" fills A, B and C.
-                            kvar = 65
-                            Dim dataRow As DataRow = MSMQ_Excel.NewRow
-                            For Each strRow In MobileRow
+                            ColumnCode = 65
+                            Dim dataRow As DataRow = DtCsv.NewRow
+                            For Each Field In Fields
                                 ' Columns are added only when a row has more fields than any
                                 ' earlier row. Shorter rows leave the later columns as DBNull,
                                 ' which ToString turns into "".
-                                If MSMQ_Excel.Columns.Contains(Chr(kvar)) = False Then
-                                    MSMQ_Excel.Columns.Add(Chr(kvar))
+                                If DtCsv.Columns.Contains(Chr(ColumnCode)) = False Then
+                                    DtCsv.Columns.Add(Chr(ColumnCode))
                                 End If
 
-                                dataRow(Chr(kvar)) = strRow
-                                kvar = kvar + 1
+                                dataRow(Chr(ColumnCode)) = Field
+                                ColumnCode = ColumnCode + 1
 
                             Next
-                            MSMQ_Excel.Rows.Add(dataRow)
+                            DtCsv.Rows.Add(dataRow)
 
                         Catch ex As Microsoft.VisualBasic.FileIO.MalformedLineException
                             ' A malformed line is reported and dropped, and parsing carries on
@@ -59,7 +59,7 @@ Partial Public Class FrmSendWhatsApp
                 PGFileText.Visible = True
                 PGFileText.Style = ProgressBarStyle.Blocks
                 LblFileWithTextCounter.Visible = True
-                For Each row As DataRow In MSMQ_Excel.Rows
+                For Each row As DataRow In DtCsv.Rows
                     MobileNo = ""
                     Message = ""
                     FileURL = ""
@@ -67,8 +67,8 @@ Partial Public Class FrmSendWhatsApp
                     ' For 3 of 8 rows, 300 / 8 = 37.5, which becomes 38 when assigned to the
                     ' Integer Value. The last row always gives 100. An empty file never enters the
                     ' loop, so there is no division by zero.
-                    PGFileText.Value = (Bulk_MobileCounter * 100) / MSMQ_Excel.Rows.Count
-                    LblFileWithTextCounter.Text = Bulk_MobileCounter & " / " & MSMQ_Excel.Rows.Count
+                    PGFileText.Value = (Bulk_MobileCounter * 100) / DtCsv.Rows.Count
+                    LblFileWithTextCounter.Text = Bulk_MobileCounter & " / " & DtCsv.Rows.Count
 
                     Try
                         ' Two buttons share this handler, and the clicked button's Name picks the
@@ -77,7 +77,7 @@ Partial Public Class FrmSendWhatsApp
                         If sender.Name = BtnBulkSendFileWithText.Name Then
                             MobileNo = row("A")
                             Message = row("B")
-                            If MSMQ_Excel.Columns.Contains("C") = True Then
+                            If DtCsv.Columns.Contains("C") = True Then
                                 FileURL = row("C").ToString
                             Else
                                 FileURL = ""
@@ -89,18 +89,18 @@ Partial Public Class FrmSendWhatsApp
                                 End If
                             End If
                         Else
-                            Dim MSMQ_ROW = MSMQ_MobileNo.NewRow
-                            MSMQ_ROW("MobileNo") = row("A")
-                            MSMQ_ROW("Message") = TxtFileText.Text
-                            For Each Col As DataColumn In MSMQ_Excel.Columns
+                            Dim MessageRow = DtMessages.NewRow
+                            MessageRow("MobileNo") = row("A")
+                            MessageRow("Message") = TxtFileText.Text
+                            For Each Col As DataColumn In DtCsv.Columns
                                 ' Placeholders such as "<B>" in the template are replaced,
                                 ' ignoring case, by the row's value in that column. Every
                                 ' occurrence is replaced. Column A is the number and is never used
                                 ' as a placeholder.
-                                If Col.ColumnName <> "A" Then MSMQ_ROW("Message") = Replace(MSMQ_ROW("Message"), "<" & Col.ColumnName & ">", row(Col.ColumnName).ToString, 1, , CompareMethod.Text)
+                                If Col.ColumnName <> "A" Then MessageRow("Message") = Replace(MessageRow("Message"), "<" & Col.ColumnName & ">", row(Col.ColumnName).ToString, 1, , CompareMethod.Text)
                             Next
 
-                            MSMQ_MobileNo.Rows.Add(MSMQ_ROW)
+                            DtMessages.Rows.Add(MessageRow)
                         End If
                     Catch ex As System.Exception
                         Bulk_ERRORList = Bulk_ERRORList & "MobileNo. " & row("A") & " | Api Error: " & ex.Message & vbNewLine
@@ -114,7 +114,7 @@ Partial Public Class FrmSendWhatsApp
                 ' In number-only mode the loop above only builds the message table. Sending
                 ' happens here in a single call, and that call also gets the progress bar, counter
                 ' label and error text gathered so far.
-                If sender.Name = BtnBulkSendFileWithText_MobileNo.Name Then ClsNotificationApp_I.SendFileWithText(MSMQ_MobileNo, TxtFile_FILEText.Text, PGFileText, LblFileWithTextCounter, Bulk_ERRORList)
+                If sender.Name = BtnBulkSendFileWithText_MobileNo.Name Then ClsNotificationApp_I.SendFileWithText(DtMessages, TxtFile_FILEText.Text, PGFileText, LblFileWithTextCounter, Bulk_ERRORList)
 
                 If Bulk_ERRORList <> "" Then
                     MsgBox("Message Sending Completed." & vbNewLine & "Please Check Below Error Lines : " & vbNewLine & Bulk_ERRORList, MsgBoxStyle.Exclamation, Title:="Send Bulk Text")
@@ -127,7 +127,7 @@ Partial Public Class FrmSendWhatsApp
                         objWtr.WriteLine(Bulk_ERRORList)
                         objWtr.Flush()
                         objWtr.Dispose()
-                        MsgBox(Microsoft.VisualBasic.Constants.vbNullString + "Error Log File Saved At : " + Application.StartupPath & "\" & Filename)
+                        MsgBox("Error Log File Saved At : " + Application.StartupPath & "\" & Filename)
                     End If
                 Else
                     MsgBox("Message Sending Completed Successfully", MsgBoxStyle.Information, Title:="Bulk Sending")
@@ -155,9 +155,9 @@ Partial Public Class FrmSendWhatsApp
                 TxtContactName.Focus()
                 Exit Sub
             End If
-            Dim objMSN As New OpenFileDialog
-            objMSN.Filter = "csv File|*.csv|txt File|*.txt"
-            If objMSN.ShowDialog = Windows.Forms.DialogResult.OK Then
+            Dim OpenFile As New OpenFileDialog
+            OpenFile.Filter = "csv File|*.csv|txt File|*.txt"
+            If OpenFile.ShowDialog = Windows.Forms.DialogResult.OK Then
                 Dim MobileNo As String = ""
                 Dim ContactName As String = ""
                 Dim ContactNumber As String = ""
@@ -166,7 +166,7 @@ Partial Public Class FrmSendWhatsApp
                 Dim ErrorList As String = ""
                 ' Counter is 1-based and counts every line, blank ones included, so "Line No."
                 ' matches the file's own line numbering.
-                Dim Lines() As String = IO.File.ReadAllLines(objMSN.FileName)
+                Dim Lines() As String = IO.File.ReadAllLines(OpenFile.FileName)
                 PGContact.Visible = True
                 PGContact.Style = ProgressBarStyle.Blocks
                 LblContactCounter.Visible = True
@@ -235,7 +235,7 @@ Partial Public Class FrmSendWhatsApp
                         objWtr.WriteLine(ErrorList)
                         objWtr.Flush()
                         objWtr.Dispose()
-                        MsgBox(Microsoft.VisualBasic.Constants.vbNullString + "Error Log File Saved At : " + Application.StartupPath & "\" & Filename)
+                        MsgBox("Error Log File Saved At : " + Application.StartupPath & "\" & Filename)
                     End If
                 Else
                     MsgBox("Contact Sending Completed Successfully", MsgBoxStyle.Information, Title:="Bulk Sending")
@@ -260,9 +260,9 @@ Partial Public Class FrmSendWhatsApp
                 TxtLatitude.Focus()
                 Exit Sub
             End If
-            Dim objMSN As New OpenFileDialog
-            objMSN.Filter = "csv File|*.csv|txt File|*.txt"
-            If objMSN.ShowDialog = Windows.Forms.DialogResult.OK Then
+            Dim OpenFile As New OpenFileDialog
+            OpenFile.Filter = "csv File|*.csv|txt File|*.txt"
+            If OpenFile.ShowDialog = Windows.Forms.DialogResult.OK Then
                 Dim MobileNo As String = ""
                 Dim Latitude As String = ""
                 Dim Longitude As String = ""
@@ -272,7 +272,7 @@ Partial Public Class FrmSendWhatsApp
 
                 Dim Counter = 0
                 Dim ErrorList As String = ""
-                Dim Lines() As String = IO.File.ReadAllLines(objMSN.FileName)
+                Dim Lines() As String = IO.File.ReadAllLines(OpenFile.FileName)
                 PGLocation.Visible = True
                 PGLocation.Style = ProgressBarStyle.Blocks
                 LblLocationCounter.Visible = True
@@ -346,7 +346,7 @@ Partial Public Class FrmSendWhatsApp
                         objWtr.WriteLine(ErrorList)
                         objWtr.Flush()
                         objWtr.Dispose()
-                        MsgBox(Microsoft.VisualBasic.Constants.vbNullString + "Error Log File Saved At : " + Application.StartupPath & "\" & Filename)
+                        MsgBox("Error Log File Saved At : " + Application.StartupPath & "\" & Filename)
                     End If
                 Else
                     MsgBox("Location Sending Completed Successfully", MsgBoxStyle.Information, Title:="Bulk Sending")
@@ -366,41 +366,39 @@ Partial Public Class FrmSendWhatsApp
     Private Sub BtnGetQRCode_Click(sender As Object, e As EventArgs) Handles BtnGetQRCode.Click
         Dim ApiResult = ClsNotificationApp_I.Get_QRCode
         Try
-            Dim NotificationAppResult As New DataTable
-            Dim IsNull As String = ApiResult.Trim
-            Dim JSONError As DataRow() = Nothing
-            Dim ErrorMsg As String = ""
-            Dim ErrorLine As Integer = Nothing
+            Dim DtResult As New DataTable
+            Dim NoRows As DataRow() = Nothing
+            Dim SubColumns As String = ""
+            Dim LastPos As Integer = Nothing
             ' Both calls parse the same trimmed response. Only the second call's row array is
             ' copied into the table below.
-            ConvertJsonToDataTable(IsNull, NotificationAppResult, JSONError, ErrorMsg, ErrorLine, True, True, "")
+            ConvertJsonToDataTable(ApiResult.Trim, DtResult, NoRows, SubColumns, LastPos, True, True, "")
 
-            Dim MyErrorwob() As DataRow
-            ReDim MyErrorwob(0)
-            Dim ValidJSON As String = ApiResult.Trim
-            ErrorMsg = ""
-            ErrorLine = Nothing
-            ConvertJsonToDataTable(ValidJSON, NotificationAppResult, MyErrorwob, ErrorMsg, ErrorLine, False, True, "")
-            ErrorLine = MyErrorwob.Length - 1
+            Dim Rows() As DataRow
+            ReDim Rows(0)
+            SubColumns = ""
+            LastPos = Nothing
+            ConvertJsonToDataTable(ApiResult.Trim, DtResult, Rows, SubColumns, LastPos, False, True, "")
+            LastPos = Rows.Length - 1
             'Array turn Datatable
-            For v = 0 To ErrorLine
-                If MyErrorwob(v) Is Nothing = False Then
-                    Dim dataRow As DataRow = NotificationAppResult.NewRow
-                    dataRow.ItemArray = MyErrorwob(v).ItemArray
-                    NotificationAppResult.Rows.Add(dataRow)
+            For v = 0 To LastPos
+                If Rows(v) Is Nothing = False Then
+                    Dim dataRow As DataRow = DtResult.NewRow
+                    dataRow.ItemArray = Rows(v).ItemArray
+                    DtResult.Rows.Add(dataRow)
                 End If
             Next
             ' A response that produces one column or fewer has no status fields to read, so the
             ' handler returns without changing the display.
-            If NotificationAppResult.Columns.Count <= 1 Then Exit Sub
+            If DtResult.Columns.Count <= 1 Then Exit Sub
 
-            Dim Dr As DataRow = NotificationAppResult.Rows(0)
+            Dim Dr As DataRow = DtResult.Rows(0)
             PB_QRCode.Visible = False
             LblQRCode_Status.Visible = False
             BtnLogout.Visible = False
             ' Only the first row is read. "Data_Status" equal to TRUE, in any case, means the
             ' instance is linked, so the QR image is hidden and polling stops.
-            If NotificationAppResult.Columns.Contains("Data_Status") AndAlso Dr("Data_Status").ToString.ToUpper = "TRUE" Then 'Connected
+            If DtResult.Columns.Contains("Data_Status") AndAlso Dr("Data_Status").ToString.ToUpper = "TRUE" Then 'Connected
                 LblQRCode_Status.Visible = True
                 LblQRCode_Status.Text = ""
                 LblQRCode_Status.Text = "Status : " & vbTab & vbTab & IIf(Dr("Info_Connected").ToString.ToUpper = "TRUE", "Connected", "Phone Not Connected")
@@ -423,9 +421,9 @@ Partial Public Class FrmSendWhatsApp
                 Dim bytes As Byte() = wc.DownloadData(Dr("data").ToString)
                 wc.Dispose()
                 Dim ms As MemoryStream = New MemoryStream(bytes)
-                Dim profile_image As Bitmap = CType(Image.FromStream(ms), Bitmap)
+                Dim QRImage As Bitmap = CType(Image.FromStream(ms), Bitmap)
                 If PB_QRCode.Image IsNot Nothing Then PB_QRCode.Image.Dispose()
-                PB_QRCode.Image = profile_image
+                PB_QRCode.Image = QRImage
 
                 ' Polling starts only if it is not already running. The first tick is skipped
                 ' because a QR image was just fetched.

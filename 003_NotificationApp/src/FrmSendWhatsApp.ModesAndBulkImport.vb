@@ -186,44 +186,44 @@ Partial Public Class FrmSendWhatsApp
     Private Sub BtnImportFromContact_Click(sender As Object, e As EventArgs) Handles BtnImportFromContact.Click
         Try
             Dim sJSON As String = ClsNotificationApp_I.Get_ContactsList()
-            Dim dt_X As New DataTable
+            Dim DtContacts As New DataTable
             ' The JSON is passed twice with different arguments, and the rows come back in
             ' Dr_Array. Dr_Array starts with one slot, and null slots are skipped.
-            ConvertJsonToDataTable(sJSON.Trim, dt_X, Nothing, "", 0, True, True, "")
+            ConvertJsonToDataTable(sJSON.Trim, DtContacts, Nothing, "", 0, True, True, "")
             Dim Dr_Array(0) As DataRow
-            ConvertJsonToDataTable(sJSON.Trim, dt_X, Dr_Array, "", 0, False, True, "")
+            ConvertJsonToDataTable(sJSON.Trim, DtContacts, Dr_Array, "", 0, False, True, "")
             For I As Integer = 0 To Dr_Array.Length - 1
                 If Dr_Array(I) IsNot Nothing Then
-                    Dim newrow = dt_X.NewRow
+                    Dim newrow = DtContacts.NewRow
                     ' ItemArray copies values by position, so Dr_Array rows must have the same
-                    ' column order as dt_X.
+                    ' column order as DtContacts.
                     newrow.ItemArray = Dr_Array(I).ItemArray
-                    dt_X.Rows.Add(newrow)
+                    DtContacts.Rows.Add(newrow)
                 End If
             Next
             ' A table with one column or none counts as no data. The Finally block still hides the
             ' counter and rebuilds the tags.
-            If dt_X.Columns.Count <= 1 Then
+            If DtContacts.Columns.Count <= 1 Then
                 Exit Sub
             End If
             ' The counter is shown only once a usable table has arrived.
             LblBulkSend_Contact_Load_Counter.Visible = True
             Dim SNo As Integer = 0
-            For Each dr As DataRow In dt_X.Rows
+            For Each dr As DataRow In DtContacts.Rows
                 ' Numbers already in Dt_BulkSend are skipped. Single quotes are doubled so the
                 ' Select filter expression stays valid.
                 If Dt_BulkSend.Select("MobileNo = '" & dr("Id").ToString.Replace("'", "''") & "' ").Length = 0 Then
-                    Dim JDR = Dt_BulkSend.NewRow
-                    JDR("Select") = True
-                    JDR("MobileNo") = dr("Id").ToString
-                    JDR("Name") = dr("Name").ToString
-                    JDR("Status") = ""
-                    Dt_BulkSend.Rows.Add(JDR)
+                    Dim BulkRow = Dt_BulkSend.NewRow
+                    BulkRow("Select") = True
+                    BulkRow("MobileNo") = dr("Id").ToString
+                    BulkRow("Name") = dr("Name").ToString
+                    BulkRow("Status") = ""
+                    Dt_BulkSend.Rows.Add(BulkRow)
 
                     SNo += 1
                     ' SNo counts only added rows, while the total includes skipped ones. For
                     ' example, with 10 contacts and 7 already present, the counter ends at 3/10.
-                    LblBulkSend_Contact_Load_Counter.Text = SNo & "/" & dt_X.Rows.Count
+                    LblBulkSend_Contact_Load_Counter.Text = SNo & "/" & DtContacts.Rows.Count
                     ' DoEvents lets the counter repaint inside the loop. It also processes other
                     ' queued clicks while rows are still being added.
                     Application.DoEvents()
@@ -240,42 +240,41 @@ Partial Public Class FrmSendWhatsApp
     Private Sub BtnImportGroups_Click(sender As Object, e As EventArgs) Handles BtnImportGroups.Click
         Try
             Dim sJSON As String = ClsNotificationApp_I.Get_GroupList()
-            Dim dt_X As New DataTable
-            ConvertJsonToDataTable(sJSON.Trim, dt_X, Nothing, "", 0, True, True, "")
+            Dim DtGroups As New DataTable
+            ConvertJsonToDataTable(sJSON.Trim, DtGroups, Nothing, "", 0, True, True, "")
             Dim Dr_Array(0) As DataRow
-            ConvertJsonToDataTable(sJSON.Trim, dt_X, Dr_Array, "", 0, False, True, "")
+            ConvertJsonToDataTable(sJSON.Trim, DtGroups, Dr_Array, "", 0, False, True, "")
             For I As Integer = 0 To Dr_Array.Length - 1
                 If Dr_Array(I) IsNot Nothing Then
-                    Dim newrow = dt_X.NewRow
+                    Dim newrow = DtGroups.NewRow
                     newrow.ItemArray = Dr_Array(I).ItemArray
-                    dt_X.Rows.Add(newrow)
+                    DtGroups.Rows.Add(newrow)
                 End If
             Next
-            If dt_X.Columns.Count <= 1 Then
+            If DtGroups.Columns.Count <= 1 Then
                 Exit Sub
             End If
-            Dim TempDT As New DataTable
             ' Keeps distinct Id/Name pairs. The full table is stored in DGV_GroupList.Tag before
-            ' dt_X is replaced by the distinct copy.
-            Dim DT_GROUP As DataTable = dt_X.DefaultView.ToTable(True, Split("Id,Name", ","))
-            Me.DGV_GroupList.Tag = dt_X.Copy
-            dt_X = DT_GROUP.Copy
+            ' DtGroups is replaced by the distinct copy.
+            Dim DT_GROUP As DataTable = DtGroups.DefaultView.ToTable(True, Split("Id,Name", ","))
+            Me.DGV_GroupList.Tag = DtGroups.Copy
+            DtGroups = DT_GROUP.Copy
             DT_GROUP.Dispose()
             LblBulkSend_Contact_Load_Counter.Visible = True
             Dim SNo As Integer = 0
-            For Each dr As DataRow In dt_X.Rows
+            For Each dr As DataRow In DtGroups.Rows
                 If Dt_BulkSend.Select("MobileNo = '" & dr("Id").ToString.Replace("'", "''") & "' ").Length = 0 Then
                     ' Groups with an empty Id are not added but are still counted in SNo.
                     If Not dr("Id").ToString = "" Then
-                        Dim JDR = Dt_BulkSend.NewRow
-                        JDR("Select") = True
-                        JDR("MobileNo") = dr("Id").ToString
-                        JDR("Name") = dr("Name").ToString
-                        JDR("Status") = ""
-                        Dt_BulkSend.Rows.Add(JDR)
+                        Dim BulkRow = Dt_BulkSend.NewRow
+                        BulkRow("Select") = True
+                        BulkRow("MobileNo") = dr("Id").ToString
+                        BulkRow("Name") = dr("Name").ToString
+                        BulkRow("Status") = ""
+                        Dt_BulkSend.Rows.Add(BulkRow)
                     End If
                     SNo += 1
-                    LblBulkSend_Contact_Load_Counter.Text = SNo & "/" & dt_X.Rows.Count
+                    LblBulkSend_Contact_Load_Counter.Text = SNo & "/" & DtGroups.Rows.Count
                     Application.DoEvents()
                 End If
             Next
@@ -369,7 +368,7 @@ Partial Public Class FrmSendWhatsApp
             If ofd.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 Dim sno As Int32 = 0
                 LblBulkSend_Contact_Load_Counter.Visible = True
-                Dim ProCode As Int32 = Asc("A")
+                Dim ColumnCode As Int32 = Asc("A")
                 Dim DR As DataRow
                 Using TFP As New FileIO.TextFieldParser(ofd.FileName)
                     TFP.TextFieldType = FileIO.FieldType.Delimited
@@ -377,14 +376,14 @@ Partial Public Class FrmSendWhatsApp
                     Do While Not TFP.EndOfData
                         Try
                             Dim CurrentRow = TFP.ReadFields
-                            ' ProCode maps field position to a letter. Field 1 (A) is MobileNo,
+                            ' ColumnCode maps field position to a letter. Field 1 (A) is MobileNo,
                             ' field 2 (B) is Name, and fields 3, 4, ... go to columns named C, D,
                             ' ... For example, "9199,Ann,X" gives MobileNo 9199, Name Ann and
                             ' column C = X.
-                            ProCode = Asc("A")
+                            ColumnCode = Asc("A")
                             DR = Dt_BulkSend.NewRow
                             For Each field In CurrentRow
-                                If ProCode = Asc("A") Then
+                                If ColumnCode = Asc("A") Then
 
                                     ' The row is added as soon as field A is read. Later fields
                                     ' are written into the row already in the table. With
@@ -400,23 +399,23 @@ Partial Public Class FrmSendWhatsApp
                                     Else
                                         Exit For
                                     End If
-                                ElseIf ProCode = Asc("B") Then
+                                ElseIf ColumnCode = Asc("B") Then
                                     DR("Name") = field
                                 Else
 
                                     ' Letter columns are created on first use and are never
                                     ' removed. A later line with more fields adds more columns,
                                     ' and earlier rows keep those columns null.
-                                    If Not Dt_BulkSend.Columns.Contains(Chr(ProCode)) Then
-                                        Dt_BulkSend.Columns.Add(Chr(ProCode))
-                                        ComBulkSend_FileColumn.Items.Add("<" & Chr(ProCode).ToString & ">")
+                                    If Not Dt_BulkSend.Columns.Contains(Chr(ColumnCode)) Then
+                                        Dt_BulkSend.Columns.Add(Chr(ColumnCode))
+                                        ComBulkSend_FileColumn.Items.Add("<" & Chr(ColumnCode) & ">")
                                     End If
-                                    DR(Chr(ProCode)) = field
+                                    DR(Chr(ColumnCode)) = field
 
                                 End If
-                                ProCode += +1
+                                ColumnCode += 1
                             Next
-                            sno += +1
+                            sno += 1
                             ' sno counts every line read, including duplicate lines that were
                             ' skipped.
                             LblBulkSend_Contact_Load_Counter.Text = sno

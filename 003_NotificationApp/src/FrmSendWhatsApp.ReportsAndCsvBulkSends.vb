@@ -257,9 +257,6 @@ Partial Public Class FrmSendWhatsApp
             OpenFile.Filter = "csv File|*.csv|txt File|*.txt"
             If OpenFile.ShowDialog = System.Windows.Forms.DialogResult.OK Then
 
-                Dim DtText As New DataTable
-                DtText.Columns.Add("MobileNo")
-                DtText.Columns.Add("Message")
                 Dim MobileNo As String = ""
                 Dim SendText As String = ""
                 Dim SubCounter As Integer = 0
@@ -268,7 +265,7 @@ Partial Public Class FrmSendWhatsApp
                 PGText.Style = ProgressBarStyle.Blocks
                 LblTextCounter.Visible = True
 
-                Dim dtRemoveDuplicate As New DataTable
+                Dim DtCsv As New DataTable
                 Dim row As DataRow
                 Dim col() As String
                 Dim c As String
@@ -282,16 +279,16 @@ Partial Public Class FrmSendWhatsApp
                         Try
                             col = MyReader.ReadFields ' Parse field into fields.
                             n = 65
-                            row = dtRemoveDuplicate.NewRow()
+                            row = DtCsv.NewRow()
                             For Each c In col ' Loop through the date area
                                 ' Insert column into temporary DataTable.
-                                If Not dtRemoveDuplicate.Columns.Contains(Chr(n)) Then
-                                    dtRemoveDuplicate.Columns.Add(Chr(n))
+                                If Not DtCsv.Columns.Contains(Chr(n)) Then
+                                    DtCsv.Columns.Add(Chr(n))
                                 End If
                                 row(Chr(n)) = c
                                 n = n + 1
                             Next
-                            dtRemoveDuplicate.Rows.Add(row)
+                            DtCsv.Rows.Add(row)
                         Catch ex As FileIO.MalformedLineException
                             ' After a malformed line, ReadFields moves past it, so parsing
                             ' continues with the next line.
@@ -300,11 +297,11 @@ Partial Public Class FrmSendWhatsApp
                     End While
                 End Using
 
-                For Each Dr As DataRow In dtRemoveDuplicate.Rows
+                For Each Dr As DataRow In DtCsv.Rows
                     MobileNo = Dr("A").ToString
                     If sender.Name = BtnBulkSendText_MobileNo.Name Then
                         SendText = TxtText.Text
-                        For Each DataCol As DataColumn In dtRemoveDuplicate.Columns
+                        For Each DataCol As DataColumn In DtCsv.Columns
                             If DataCol.ColumnName <> "A" Then
                                 ' Column A is the number and is never substituted. Placeholders
                                 ' match case-insensitively, so the template "Hi <c>" with C=John
@@ -319,8 +316,8 @@ Partial Public Class FrmSendWhatsApp
                     SubCounter += 1
                     ' SubCounter is 1-based, so the last row reaches 100. Count is at least 1
                     ' inside the loop.
-                    PGText.Value = (SubCounter * 100) / dtRemoveDuplicate.Rows.Count
-                    LblTextCounter.Text = SubCounter & " / " & dtRemoveDuplicate.Rows.Count
+                    PGText.Value = (SubCounter * 100) / DtCsv.Rows.Count
+                    LblTextCounter.Text = SubCounter & " / " & DtCsv.Rows.Count
                     ' Lets the progress bar and counter repaint between blocking sends.
                     Application.DoEvents()
                     Try
@@ -370,15 +367,15 @@ Partial Public Class FrmSendWhatsApp
             Dim OpenFile As New OpenFileDialog
             OpenFile.Filter = "csv File|*.csv|txt File|*.txt"
             If OpenFile.ShowDialog = System.Windows.Forms.DialogResult.OK Then
-                Dim ExportDTable As New DataTable
-                ExportDTable.Columns.Add("MobileNo")
+                Dim DtMobileNo As New DataTable
+                DtMobileNo.Columns.Add("MobileNo")
                 Dim SubCounter As Integer = 0
                 Dim ErrorText As String = ""
                 PGFILE.Visible = True
                 PGFILE.Style = ProgressBarStyle.Blocks
                 LblFileCounter.Visible = True
 
-                Dim dtRemoveDuplicate As New DataTable
+                Dim DtCsv As New DataTable
                 Dim row As DataRow
                 Dim col() As String
                 Dim c As String
@@ -392,26 +389,26 @@ Partial Public Class FrmSendWhatsApp
                         Try
                             col = MyReader.ReadFields ' Parse field into fields.
                             n = 65
-                            row = dtRemoveDuplicate.NewRow()
+                            row = DtCsv.NewRow()
                             For Each c In col ' Loop through the date area
                                 ' Insert column into temporary DataTable.
-                                If Not dtRemoveDuplicate.Columns.Contains(Chr(n)) Then
-                                    dtRemoveDuplicate.Columns.Add(Chr(n))
+                                If Not DtCsv.Columns.Contains(Chr(n)) Then
+                                    DtCsv.Columns.Add(Chr(n))
                                 End If
                                 row(Chr(n)) = c
                                 n = n + 1
                             Next
-                            dtRemoveDuplicate.Rows.Add(row)
+                            DtCsv.Rows.Add(row)
                         Catch ex As FileIO.MalformedLineException
                             MsgBox("Line " & ex.Message & "is not valid and will be skipped.")
                         End Try
                     End While
                 End Using
 
-                For Each Dr As DataRow In dtRemoveDuplicate.Rows
+                For Each Dr As DataRow In DtCsv.Rows
                     SubCounter += 1
-                    PGFILE.Value = (SubCounter * 100) / dtRemoveDuplicate.Rows.Count
-                    LblFileCounter.Text = SubCounter & " / " & dtRemoveDuplicate.Rows.Count
+                    PGFILE.Value = (SubCounter * 100) / DtCsv.Rows.Count
+                    LblFileCounter.Text = SubCounter & " / " & DtCsv.Rows.Count
                     Try
                         ' Numbers shorter than 10 characters are reported and skipped. Continue
                         ' For also skips the gap sleep. "Line No." counts parsed rows, so lines
@@ -436,9 +433,9 @@ Partial Public Class FrmSendWhatsApp
                             Else
                                 ' Nothing is sent for these rows inside the loop, yet the gap
                                 ' sleep still runs for each one.
-                                row = ExportDTable.NewRow()
+                                row = DtMobileNo.NewRow()
                                 row("MobileNo") = Dr("A")
-                                ExportDTable.Rows.Add(row)
+                                DtMobileNo.Rows.Add(row)
                             End If
                         End If
                     Catch ex As Exception
@@ -449,7 +446,7 @@ Partial Public Class FrmSendWhatsApp
                 If sender.Name = BtnBulkSendFile_MobileNo.Name Then
                     ' One call sends the TxtFile_FILE path to all collected numbers. It is handed
                     ' the progress bar, the counter label and ErrorText.
-                    ClsNotificationApp_I.SendFile(ExportDTable, TxtFile_FILE.Text, PGFILE, LblFileCounter, ErrorText)
+                    ClsNotificationApp_I.SendFile(DtMobileNo, TxtFile_FILE.Text, PGFILE, LblFileCounter, ErrorText)
                 End If
 
 

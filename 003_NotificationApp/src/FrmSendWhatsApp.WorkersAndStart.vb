@@ -140,7 +140,7 @@ Partial Public Class FrmSendWhatsApp
         End If
     End Sub
 
-    Private Sub BtnBrowse_FILEtext_Click(sender As Object, e As EventArgs) Handles BtnBrowse_FILEText.Click
+    Private Sub BtnBrowse_FILEText_Click(sender As Object, e As EventArgs) Handles BtnBrowse_FILEText.Click
         Dim OD As New OpenFileDialog
         OD.Filter = "All File|*.*"
         If OD.ShowDialog = Windows.Forms.DialogResult.OK Then
