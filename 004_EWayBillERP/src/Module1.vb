@@ -1,9 +1,3 @@
-Imports System.IO
-Imports System.Text
-Imports System.Net
-Imports System.Data.SqlClient
-Imports System.Web.Script.Serialization
-
 ''' <summary>
 ''' Console entry module. It reads one invoice from the company database and either writes its e-way
 ''' bill JSON to disk or posts to the configured service.
