@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports System.Data.OleDb
 Imports System.Net.Mail
-Imports NotificationDLL
+Imports notificationDll
 
 Partial Public Class FrmSendWhatsApp
     Inherits System.Windows.Forms.Form
@@ -55,8 +55,7 @@ Partial Public Class FrmSendWhatsApp
             ' A header click gives RowIndex -1. The exception this raises is swallowed by the
             ' empty Catch.
             If DGV_BulkSend_File.Columns(e.ColumnIndex).Name.ToUpper = "DELETE" Then
-                Dim rc As Integer = e.RowIndex
-                Me.DGV_BulkSend_File.Rows.Remove(DGV_BulkSend_File.Rows(rc))
+                Me.DGV_BulkSend_File.Rows.Remove(DGV_BulkSend_File.Rows(e.RowIndex))
             End If
         Catch ex As Exception
 
@@ -65,8 +64,7 @@ Partial Public Class FrmSendWhatsApp
     Private Sub DGV_BulkSend_List_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGV_BulkSend_List.CellContentClick
         Try
             If DGV_BulkSend_List.Columns(e.ColumnIndex).Name.ToUpper = "DELETE" Then
-                Dim rc As Integer = e.RowIndex
-                Me.DGV_BulkSend_List.Rows.Remove(DGV_BulkSend_List.Rows(rc))
+                Me.DGV_BulkSend_List.Rows.Remove(DGV_BulkSend_List.Rows(e.RowIndex))
             End If
         Catch ex As Exception
 

@@ -176,7 +176,7 @@ Partial Public Class FrmSendWhatsApp
         e.Argument(0) = ClsNotificationApp_I.SendFile(TxtNumber_FILE.Text, TxtFile_FILE.Text, "", "")
     End Sub
 
-    Private Sub BGFILEText_DoWork(sender As Object, e As DoWorkEventArgs) Handles BGFileText.DoWork
+    Private Sub BGFileText_DoWork(sender As Object, e As DoWorkEventArgs) Handles BGFileText.DoWork
         'Send File With Text
         e.Argument(0) = ClsNotificationApp_I.SendFileWithText(TxtNumber_FILEText.Text, TxtFile_FILEText.Text, TxtFileText.Text, "", "")
     End Sub
