@@ -61,20 +61,20 @@ Public Module Module1
             ' settings, 5 optional software type. With fewer than four parts, indexing throws and
             ' the run ends in the outer Catch.
             Dim SplitData() As String = strSerUpdate.Split("æ")
-            TrType = SplitData(0).ToString()
-            SqlServerName = SplitData(1).ToString()
-            ComnyCode = SplitData(2).ToString()
+            TrType = SplitData(0)
+            SqlServerName = SplitData(1)
+            ComnyCode = SplitData(2)
             ' InvId is a Long, so the text converts here. Non-numeric input throws and ends the
             ' run.
-            InvId = SplitData(3).ToString()
+            InvId = SplitData(3)
             ' A missing fifth field is treated as no service settings, instead of ending the run.
             Try
-                TrTypeSave = SplitData(4).ToString()
+                TrTypeSave = SplitData(4)
             Catch ex As Exception
                 TrTypeSave = ""
             End Try
             Try
-                SoftwareType = SplitData(5).ToString()
+                SoftwareType = SplitData(5)
             Catch ex As Exception
                 SoftwareType = ""
             End Try
@@ -84,10 +84,10 @@ Public Module Module1
                 ' Settings for "Save" are split on "~" as Url, client id, client secret and GSTIN.
                 ' Fewer than four parts throws and ends the run.
                 Dim SaveParts() As String = TrTypeSave.Split("~")
-                Url = SaveParts(0).ToString()
-                gtclient_Id = SaveParts(1).ToString()
-                gtclient_Secret = SaveParts(2).ToString()
-                gtGSTIN = SaveParts(3).ToString()
+                Url = SaveParts(0)
+                gtclient_Id = SaveParts(1)
+                gtclient_Secret = SaveParts(2)
+                gtGSTIN = SaveParts(3)
             End If
             ' Only the exact, case-sensitive text "ERP" takes this branch. Anything else,
             ' including a missing sixth field, takes the e-commerce branch below.
@@ -705,7 +705,7 @@ FROM    tblEwayBill where InvID =" & InvId & ""
                         IO.Directory.CreateDirectory("C:\RALNEZOData\EwayBillJSON")
                     End If
                     ' Overwrites any existing file of the same name.
-                    File.WriteAllText("C:\RALNEZOData\EwayBillJSON\" & strFileNmae & ".json", response.ToString())
+                    File.WriteAllText("C:\RALNEZOData\EwayBillJSON\" & strFileNmae & ".json", response)
                     Try
                         Process.Start("C:\RALNEZOData\EwayBillJSON\")
                     Catch ex As Exception
