@@ -210,10 +210,10 @@ Module Module1
                 ElseIf Arg(0).ToUpper = "F" Or Arg(0).ToUpper = "F_WITHCONVERTTOPDF" Then ' Sending File '15-10-2022
                     If Arg(0).ToUpper = "F_WITHCONVERTTOPDF" Then
                         ' A file not ending in .pdf (any case) is exported to PDF first.
-                        ' GetPdfPrinterName replaces Arg(4) by reference, so the send below uses
+                        ' ConvertToPdf replaces Arg(4) by reference, so the send below uses
                         ' the new PDF path.
                         If Microsoft.VisualBasic.Right(Arg(4), 4).ToString.ToUpper <> ".PDF" Then
-                            GetPdfPrinterName(Arg(4))
+                            ConvertToPdf(Arg(4))
                         End If
                     End If
                     ' A sixth argument switches to the file-with-text call. With only five
@@ -277,19 +277,19 @@ Module Module1
                         If DT.Rows(0)("Status").ToString.ToUpper.Trim <> "ACTIVE" Then
                             MsgBox("Your Account Status Is " & DT.Rows(0)("Status").ToString)
                         Else
-                            Dim BanelceSt As String = ""
+                            Dim BalanceSt As String = ""
                             If DT.Columns.Contains("Quota") Then
-                                BanelceSt = "Balance : " & DT.Rows(0)("Quota").ToString
+                                BalanceSt = "Balance : " & DT.Rows(0)("Quota").ToString
                             End If
 
                             If DT.Columns.Contains("expiryDate") Then
                                 ' Mid positions 9, 6 and 1 turn a yyyy-MM-dd value into
                                 ' dd-MM-yyyy.
-                                BanelceSt &= " | Expiry Date : " & Mid(DT.Rows(0)("expiryDate"), 9, 2) & "-" &
+                                BalanceSt &= " | Expiry Date : " & Mid(DT.Rows(0)("expiryDate"), 9, 2) & "-" &
                                                                     Mid(DT.Rows(0)("expiryDate"), 6, 2) & "-" &
                                                                     Mid(DT.Rows(0)("expiryDate"), 1, 4)
                             End If
-                            MsgBox(BanelceSt)
+                            MsgBox(BalanceSt)
                         End If
                     End If
                     ' BALANCE and QRCODE report only by message box and never reach the shared
@@ -455,8 +455,8 @@ Module Module1
     ''' </summary>
     Public Sub ConvertJsonToDataTable(f_JSonSt As String, ByRef f_Dt As DataTable, Optional ByRef f_DrNew() As DataRow = Nothing, Optional ByRef f_Sub_UpdatedColumnsSt As String = "", Optional ByRef f_MySubLastPos As Integer = 0, Optional f_OnlyStructure As Boolean = False, Optional f_IsColumnsWithSubHeading As Boolean = False, Optional f_SubHeading As String = "")
 
-        Dim OpeningBrg As Integer = 0
-        Dim ClosingBrg As Integer = 0
+        Dim OpeningBraces As Integer = 0
+        Dim ClosingBraces As Integer = 0
         Dim LastComma As Integer = 1
         Dim JsonString As String = ""
         Dim JsonString_Frag() As String
@@ -467,25 +467,25 @@ Module Module1
         Dim NewRow_Our As DataRow = f_Dt.NewRow
 
 
-        For Btans = 0 To f_JSonSt.Length - 1
+        For Pos = 0 To f_JSonSt.Length - 1
 
             Try
-                If f_JSonSt(Btans) = "{" And IsUnderQuote = False Then
-                    OpeningBrg += 1
+                If f_JSonSt(Pos) = "{" And IsUnderQuote = False Then
+                    OpeningBraces += 1
                 End If
-                If f_JSonSt(Btans) = "}" And IsUnderQuote = False Then
+                If f_JSonSt(Pos) = "}" And IsUnderQuote = False Then
                     ' Clearing here ends a nested object's prefix, so keys after the closing brace
                     ' are not prefixed.
                     f_SubHeading = ""
-                    ClosingBrg += 1
+                    ClosingBraces += 1
                 End If
                 ' A quote ends a string only when it is followed by ':', ',', '}', ']' or the end
                 ' of the text. A quote inside a value that is followed by anything else keeps the
                 ' scanner inside the string.
-                If f_JSonSt(Btans) = """" Then
+                If f_JSonSt(Pos) = """" Then
                     If IsUnderQuote = True Then
-                        If f_JSonSt.Length > Btans + 1 Then
-                            If f_JSonSt(Btans + 1) = ":" Or f_JSonSt(Btans + 1) = "," Or f_JSonSt(Btans + 1) = "}" Or f_JSonSt(Btans + 1) = "]" Then
+                        If f_JSonSt.Length > Pos + 1 Then
+                            If f_JSonSt(Pos + 1) = ":" Or f_JSonSt(Pos + 1) = "," Or f_JSonSt(Pos + 1) = "}" Or f_JSonSt(Pos + 1) = "]" Then
                                 IsUnderQuote = False
                             End If
                         Else
@@ -497,16 +497,16 @@ Module Module1
                 End If
 
 
-                If (f_JSonSt(Btans) = "," Or f_JSonSt(Btans) = "]") And IsUnderQuote = False Then
-                    ' LastComma is 1-based for Mid, while Btans is 0-based, and the length leaves
-                    ' out the delimiter. For example, LastComma 1 with the delimiter at Btans 5
+                If (f_JSonSt(Pos) = "," Or f_JSonSt(Pos) = "]") And IsUnderQuote = False Then
+                    ' LastComma is 1-based for Mid, while Pos is 0-based, and the length leaves
+                    ' out the delimiter. For example, LastComma 1 with the delimiter at Pos 5
                     ' gives Mid(s, 1, 5), which is characters 0 to 4.
-                    JsonString = Mid(f_JSonSt, LastComma, Btans - (LastComma - 1))
+                    JsonString = Mid(f_JSonSt, LastComma, Pos - (LastComma - 1))
                     If JsonString = "}" Then
-                        If f_JSonSt(Btans) = "]" Then
-                            Btans += 1
-                            LastComma = Btans + 1
-                            If Mid(f_JSonSt, Btans + 1, 1) = "}" Then ClosingBrg += 1
+                        If f_JSonSt(Pos) = "]" Then
+                            Pos += 1
+                            LastComma = Pos + 1
+                            If Mid(f_JSonSt, Pos + 1, 1) = "}" Then ClosingBraces += 1
                         End If
                     Else
                         ' When sub-headings are on, the key that opens a nested object becomes a
@@ -517,8 +517,8 @@ Module Module1
                             End If
                             JsonString = Mid(JsonString, InStr(JsonString, ":{", CompareMethod.Text) + 2)
                         End If
-                        ' Btans + 2 is the 1-based position just after the delimiter.
-                        LastComma = Btans + 2
+                        ' Pos + 2 is the 1-based position just after the delimiter.
+                        LastComma = Pos + 2
                         JsonString_Frag = Nothing
                         Dim IsDataWithoutHEader As Boolean = False
                         JSON_SplitHeadAndData(JsonString, JsonString_Frag, f_SubHeading, IsDataWithoutHEader)
@@ -548,7 +548,7 @@ Module Module1
 
                         ' A ']' or a bare value without a key also closes the current row, as
                         ' happens in an array of plain values.
-                        If f_JSonSt(Btans) = "]" Or IsDataWithoutHEader = True Then
+                        If f_JSonSt(Pos) = "]" Or IsDataWithoutHEader = True Then
                             If f_OnlyStructure = False Then
                                 If f_SubDataRows IsNot Nothing Then
                                     ' This flattens an array. The first element's fields go into
@@ -601,8 +601,8 @@ Module Module1
 
                             ' Reaching ']' ends this nested call. f_MySubLastPos tells the caller
                             ' how many characters were consumed.
-                            If f_JSonSt(Btans) = "]" Then
-                                f_MySubLastPos = Btans + 1
+                            If f_JSonSt(Pos) = "]" Then
+                                f_MySubLastPos = Pos + 1
                                 Exit For
                             End If
 
@@ -614,26 +614,26 @@ Module Module1
                 End If
 
 
-                ' The nested call gets the text after '[' (Mid is 1-based, so Btans + 2 is the
+                ' The nested call gets the text after '[' (Mid is 1-based, so Pos + 2 is the
                 ' next character). It collects its rows in f_SubDataRows and its column names in
-                ' SubColumnName. Btans then jumps past the array.
-                If f_JSonSt(Btans) = "[" And IsUnderQuote = False Then
-                    ConvertJsonToDataTable(Mid(f_JSonSt, Btans + 2), f_Dt, f_SubDataRows, SubColumnName, f_MySubLastPos, f_OnlyStructure, f_IsColumnsWithSubHeading)
-                    Btans += f_MySubLastPos
-                    LastComma = Btans + 1
+                ' SubColumnName. Pos then jumps past the array.
+                If f_JSonSt(Pos) = "[" And IsUnderQuote = False Then
+                    ConvertJsonToDataTable(Mid(f_JSonSt, Pos + 2), f_Dt, f_SubDataRows, SubColumnName, f_MySubLastPos, f_OnlyStructure, f_IsColumnsWithSubHeading)
+                    Pos += f_MySubLastPos
+                    LastComma = Pos + 1
                 End If
 
                 ' Balanced braces mean the current object is closed, so its last field is stored
                 ' and the row is emitted.
-                If OpeningBrg <> 0 Then
-                    If OpeningBrg = ClosingBrg Then
-                        JsonString = Mid(f_JSonSt, LastComma, Btans - (LastComma - 1))
+                If OpeningBraces <> 0 Then
+                    If OpeningBraces = ClosingBraces Then
+                        JsonString = Mid(f_JSonSt, LastComma, Pos - (LastComma - 1))
                         If JsonString <> "" Then
                             ' In this fragment ":{" becomes "_", so "info":{"id":5 yields the
                             ' column info_id.
                             JsonString = Replace(JsonString, ":{", "_")
                         End If
-                        LastComma = Btans + 2
+                        LastComma = Pos + 2
                         JsonString_Frag = Nothing
                         Dim IsDataWithoutHEader As Boolean = False
                         JSON_SplitHeadAndData(JsonString, JsonString_Frag, "", IsDataWithoutHEader)
@@ -708,20 +708,20 @@ Module Module1
                             NewRow_Our = f_Dt.NewRow
                         End If
 
-                        f_MySubLastPos = Btans + 1
+                        f_MySubLastPos = Pos + 1
 
                         ' After an object, a following ']' ends the array and the sub-columns are
                         ' reported to the caller. Otherwise the next character is skipped as the
                         ' comma between objects.
-                        If f_JSonSt.Length > Btans + 1 Then
-                            If f_JSonSt(Btans + 1) = "]" Then
+                        If f_JSonSt.Length > Pos + 1 Then
+                            If f_JSonSt(Pos + 1) = "]" Then
                                 If SubColumnName <> "" Then
                                     f_Sub_UpdatedColumnsSt = f_Sub_UpdatedColumnsSt & "," & SubColumnName
                                 End If
                                 Exit For
                             Else
-                                Btans += 1
-                                LastComma = Btans + 2
+                                Pos += 1
+                                LastComma = Pos + 2
                             End If
                         End If
                     End If
@@ -797,7 +797,7 @@ Module Module1
     ''' a PDF beside the source. The new path is handed back through f_FileName, and errors are
     ''' rethrown to the caller.
     ''' </summary>
-    Private Function GetPdfPrinterName(ByRef f_FileName As String) As Boolean
+    Private Function ConvertToPdf(ByRef f_FileName As String) As Boolean
         Try
             Dim exlAppObj As Object
             exlAppObj = CreateObject("Excel.Application")
