@@ -7,16 +7,16 @@ Public Module Module1
     Public TrType As String = ""
     Public TrTypeSave As String = ""
     Public TrTypeSaveSplit As String = ""
-    Public ComnyCode As String = ""
+    Public CompanyCode As String = ""
     Public Network As String = ""
     Public CDKey As String = ""
     Public PRODUCT As String = ""
     Public Url As String = ""
-    Public gtclient_Id As String = ""
-    Public gtclient_Secret As String = ""
-    Public gtGSTIN As String = ""
+    Public ClientId As String = ""
+    Public ClientSecret As String = ""
+    Public GSTIN As String = ""
     Public SoftwareType As String = ""
-    Dim strSerUpdate As String
+    Dim strArgument As String
     Dim InvId As Long
     ''' <summary>
     ''' Written as the root "version" value of every generated JSON file.
@@ -55,15 +55,15 @@ Public Module Module1
         ' Any exception from here on lands in the Catch at the end, which shows its message.
         ' Nothing after the failing step is written.
         Try
-            strSerUpdate = args(0)
+            strArgument = args(0)
             ' args(0) carries every setting as one string split on "æ": 0 action ("Generate" or
             ' "Save"), 1 SQL server, 2 company database, 3 invoice id, 4 optional service
             ' settings, 5 optional software type. With fewer than four parts, indexing throws and
             ' the run ends in the outer Catch.
-            Dim SplitData() As String = strSerUpdate.Split("æ")
+            Dim SplitData() As String = strArgument.Split("æ")
             TrType = SplitData(0)
             SqlServerName = SplitData(1)
-            ComnyCode = SplitData(2)
+            CompanyCode = SplitData(2)
             ' InvId is a Long, so the text converts here. Non-numeric input throws and ends the
             ' run.
             InvId = SplitData(3)
@@ -85,16 +85,16 @@ Public Module Module1
                 ' Fewer than four parts throws and ends the run.
                 Dim SaveParts() As String = TrTypeSave.Split("~")
                 Url = SaveParts(0)
-                gtclient_Id = SaveParts(1)
-                gtclient_Secret = SaveParts(2)
-                gtGSTIN = SaveParts(3)
+                ClientId = SaveParts(1)
+                ClientSecret = SaveParts(2)
+                GSTIN = SaveParts(3)
             End If
             ' Only the exact, case-sensitive text "ERP" takes this branch. Anything else,
             ' including a missing sixth field, takes the e-commerce branch below.
             If SoftwareType = "ERP" Then
                 If TrType = "Generate" Then
                     Dim response As String = ""
-                    con = "Data Source=" & SqlServerName & ";" & "Initial Catalog=" & ComnyCode & ";" & "Persist Security Info=True;User ID=sa;Password=YOUR_PASSWORD"
+                    con = "Data Source=" & SqlServerName & ";" & "Initial Catalog=" & CompanyCode & ";" & "Persist Security Info=True;User ID=sa;Password=YOUR_PASSWORD"
                     Dim Bills As New List(Of BillList)
                     Dim objJsonRoot As New EWayBillJSONTags()
                     Dim Items As New List(Of itemlist)
@@ -406,9 +406,9 @@ FROM    tblEwayBill where InvID =" & InvId & ""
                     Dim request As HttpWebRequest = DirectCast(WebRequest.Create(Url), HttpWebRequest)
                     request.Method = "POST"
                     ' Header values are sent wrapped in single quotes, e.g. abc is sent as 'abc'.
-                    request.Headers.Add("client_Id", "'" & gtclient_Id & "'")
-                    request.Headers.Add("client_Secret", "'" & gtclient_Secret & "'")
-                    request.Headers.Add("GSTIN", "'" & gtGSTIN & "'")
+                    request.Headers.Add("client_Id", "'" & ClientId & "'")
+                    request.Headers.Add("client_Secret", "'" & ClientSecret & "'")
+                    request.Headers.Add("GSTIN", "'" & GSTIN & "'")
                     ' The body is this fixed JSON text. The bill built by "Generate" is not sent.
                     Dim postData As String = "{""path"": ""/Backups""}"
                     request.ContentType = "application/json"
@@ -435,7 +435,7 @@ FROM    tblEwayBill where InvID =" & InvId & ""
             Else
                 If TrType = "Generate" Then
                     Dim response As String = ""
-                    con = "Data Source=" & SqlServerName & ";" & "Initial Catalog=" & ComnyCode & ";" & "Persist Security Info=True;User ID=sa;Password=YOUR_PASSWORD"
+                    con = "Data Source=" & SqlServerName & ";" & "Initial Catalog=" & CompanyCode & ";" & "Persist Security Info=True;User ID=sa;Password=YOUR_PASSWORD"
                     Dim Bills As New List(Of BillList)
                     Dim objJsonRoot As New EWayBillJSONTags()
                     Dim Items As New List(Of itemlist)
@@ -713,9 +713,9 @@ FROM    tblEwayBill where InvID =" & InvId & ""
                 ElseIf TrType = "Save" Then
                     Dim request As HttpWebRequest = DirectCast(WebRequest.Create(Url), HttpWebRequest)
                     request.Method = "POST"
-                    request.Headers.Add("client_Id", "'" & gtclient_Id & "'")
-                    request.Headers.Add("client_Secret", "'" & gtclient_Secret & "'")
-                    request.Headers.Add("GSTIN", "'" & gtGSTIN & "'")
+                    request.Headers.Add("client_Id", "'" & ClientId & "'")
+                    request.Headers.Add("client_Secret", "'" & ClientSecret & "'")
+                    request.Headers.Add("GSTIN", "'" & GSTIN & "'")
 
                     Dim postData As String = "{""path"": ""/Backups""}"
 
