@@ -398,7 +398,7 @@ Partial Public Class FrmSendWhatsApp
             PGInbox.Visible = True
             PGInbox.Style = ProgressBarStyle.Marquee
             ' Both dates are sent as dd-MM-yyyy text.
-            Dim Result As String = ClsNotificationApp_I.ReadInbox(Format(DTP_FromDate.Value, "dd-MM-yyyy"), Format(DTP_ToDate.Value, "dd-MM-yyyy"), ChkOnlyNewMesage.Checked, CStr(0), 0)
+            Dim Result As String = ClsNotificationApp_I.ReadInbox(Format(DTP_FromDate.Value, "dd-MM-yyyy"), Format(DTP_ToDate.Value, "dd-MM-yyyy"), ChkOnlyNewMesage.Checked, "0", 0)
             ' JSON literals are rewritten as quoted text, so "isMedia":true becomes
             ' "isMedia":"true". The matching is case-insensitive. That is why the checks below
             ' compare ToString.ToUpper with "TRUE".
