@@ -231,7 +231,7 @@ FROM    tblEwayBill where InvID =" & InvId & ""
                             End Try
                         Next
                     End If
-                    Dim maxHscode As Long = 0
+                    Dim mainHsnCode As Long = 0
                     Dim dtItem As New DataTable
                     ' This is an inner join, so sale lines whose ItemId has no tblItemMaster row
                     ' are left out of the item list.
@@ -249,7 +249,7 @@ FROM    tblEwayBill where InvID =" & InvId & ""
                                 ' value. It stays 0 when the invoice has no item rows. A
                                 ' non-numeric HSN text throws on this conversion to Long, outside
                                 ' any Try.
-                                maxHscode = dtItem.Rows(i)("HSNID").ToString()
+                                mainHsnCode = dtItem.Rows(i)("HSNID").ToString()
                             End If
                             ' The quantity text must be a whole number. Text such as "2.50" throws
                             ' FormatException here and ends the run.
@@ -370,7 +370,7 @@ FROM    tblEwayBill where InvID =" & InvId & ""
                             ' mainHsnCode is an Integer, so a Long HSN above Integer.MaxValue
                             ' overflows here. The Try then leaves the field at 0.
                             Try
-                                billItem.mainHsnCode = maxHscode
+                                billItem.mainHsnCode = mainHsnCode
                             Catch ex As Exception
                             End Try
                             ' Every bill gets the same Items list instance, not a copy.
@@ -562,7 +562,7 @@ FROM    tblEwayBill where InvID =" & InvId & ""
                             End Try
                         Next
                     End If
-                    Dim maxHscode As Long = 0
+                    Dim mainHsnCode As Long = 0
                     Dim dtItem As New DataTable
                     Dim strItem As String = "Select  SI.SlNo, isnull(M.ItemName,'') as ItemName,M.HSNID,SI.Qty,M.Unit,SI.ITaxableAmount," & vbCrLf & "SI.SGSTTaxPer, SI.CGSTTaxPer, SI.IGSTTaxPer, SI.ICessonTax IcessPercent, SI.iCessOnTax from tblsalesItem " & vbCrLf & "SI, tblItemMaster M where SI.ItemId=M.ItemID And SI.InvID =" & InvId & ""
                     dtItem = getDt(con, strItem)
@@ -574,7 +574,7 @@ FROM    tblEwayBill where InvID =" & InvId & ""
                             Entry.ProductDesc = dtItem.Rows(i)("ItemName").ToString()
                             Entry.HsnCode = dtItem.Rows(i)("HSNID").ToString()
                             If i = 0 Then
-                                maxHscode = dtItem.Rows(i)("HSNID").ToString()
+                                mainHsnCode = dtItem.Rows(i)("HSNID").ToString()
                             End If
                             Entry.quantity = Convert.ToInt32(dtItem.Rows(i)("Qty").ToString())
                             Entry.qtyUnit = dtItem.Rows(i)("Unit").ToString()
@@ -686,7 +686,7 @@ FROM    tblEwayBill where InvID =" & InvId & ""
                             Catch ex As Exception
                             End Try
                             Try
-                                billItem.mainHsnCode = maxHscode
+                                billItem.mainHsnCode = mainHsnCode
                             Catch ex As Exception
                             End Try
                             billItem.ItemList = Items
@@ -801,7 +801,7 @@ FROM    tblEwayBill where InvID =" & InvId & ""
         Public VehicleNo As String
         Public VehicleType As String
         ''' <summary>
-        ''' Narrower than the Long used for maxHscode and for itemlist.HsnCode.
+        ''' Narrower than the Long used for main's local mainHsnCode and for itemlist.HsnCode.
         ''' </summary>
         Public mainHsnCode As Integer
         Public ItemList As List(Of itemlist) = New List(Of itemlist)
@@ -826,12 +826,12 @@ FROM    tblEwayBill where InvID =" & InvId & ""
     ''' Maps a document type to a vehicle type letter: TaxInvoice gives "R", BillOfSupply gives "O",
     ''' and every other value gives "".
     ''' </summary>
-    Public Function getVehType(ByVal iVehicleType As EnumDocType) As String
+    Public Function getVehType(ByVal iDocType As EnumDocType) As String
         Dim strVehicleType As String = ""
         Try
-            If iVehicleType = EnumDocType.enumDTTaxInvoice Then
+            If iDocType = EnumDocType.enumDTTaxInvoice Then
                 strVehicleType = "R"
-            ElseIf iVehicleType = EnumDocType.enumDTBillOfSupply Then
+            ElseIf iDocType = EnumDocType.enumDTBillOfSupply Then
                 strVehicleType = "O"
             End If
 
