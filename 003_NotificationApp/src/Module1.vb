@@ -254,7 +254,7 @@ Module Module1
                         ReDim Preserve Arg(9)
                     End If
                     ResultSt = ClsNotificationApp_I.SendLocation_Button(Arg(3), Arg(4), Arg(5), Arg(6), Arg(7), Arg(8), Arg(9), "", "", "", "", "", "", "", "")
-                ElseIf Arg(0).ToString.ToUpper = "BALANCE" Then
+                ElseIf Arg(0).ToUpper = "BALANCE" Then
                     ResultSt = ClsNotificationApp_I.CheckBalance()
                     Dim DT As New DataTable
                     ' The first pass builds only the columns, and the second fills the rows.
@@ -295,7 +295,7 @@ Module Module1
                     ' BALANCE and QRCODE report only by message box and never reach the shared
                     ' result and log handling below.
                     Exit Sub
-                ElseIf Arg(0).ToString.ToUpper = "QRCODE" Then
+                ElseIf Arg(0).ToUpper = "QRCODE" Then
                     ResultSt = ClsNotificationApp_I.Get_QRCode()
                     Dim DT As New DataTable
                     ' Sub-headings are on here, so nested keys arrive as parent_key columns such
@@ -531,7 +531,7 @@ Module Module1
                                 If f_OnlyStructure = False Then
                                     ' Empty and null values (in any case) leave the cell unset,
                                     ' though the column still exists from the structure pass.
-                                    If Not (JsonString_Frag(1) = "" Or JsonString_Frag(1).ToString.ToUpper = "NULL") Then
+                                    If Not (JsonString_Frag(1) = "" Or JsonString_Frag(1).ToUpper = "NULL") Then
                                         If InStr(f_Sub_UpdatedColumnsSt, "," & Replace(Replace(Replace(JsonString_Frag(0), """", "").ToString.Trim, "{", ""), "}", "") & ",", CompareMethod.Text) = 0 Then
                                             f_Sub_UpdatedColumnsSt = f_Sub_UpdatedColumnsSt & "," & Replace(Replace(Replace(JsonString_Frag(0), """", "").ToString.Trim, "{", ""), "}", "")
                                         End If
@@ -561,7 +561,7 @@ Module Module1
                                             Dim NewRow_Our2 As DataRow = f_Dt.NewRow
                                             NewRow_Our2.ItemArray = NewRow_Our.ItemArray
                                             For Each ColInSub As String In Split(SubColumnName, ",")
-                                                If ColInSub.ToString <> "" AndAlso NewRow_Our2.Table.Columns.Contains(ColInSub) = True Then
+                                                If ColInSub <> "" AndAlso NewRow_Our2.Table.Columns.Contains(ColInSub) = True Then
                                                     NewRow_Our2(ColInSub) = f_SubDataRows(Sid).Item(ColInSub)
                                                 End If
                                             Next
@@ -574,7 +574,7 @@ Module Module1
                                             f_DrNew(f_DrNew.Length - 1) = NewRow_Our2
                                         Else
                                             For Each ColInSub As String In Split(SubColumnName, ",")
-                                                If ColInSub.ToString <> "" AndAlso NewRow_Our.Table.Columns.Contains(ColInSub) = True Then
+                                                If ColInSub <> "" AndAlso NewRow_Our.Table.Columns.Contains(ColInSub) = True Then
                                                     NewRow_Our(ColInSub) = f_SubDataRows(Sid).Item(ColInSub)
                                                 End If
                                             Next
@@ -641,7 +641,7 @@ Module Module1
                         If JsonString_Frag.Length > 1 AndAlso Replace(Replace(Replace(JsonString_Frag(0), """", "").ToString.Trim, "{", ""), "}", "") IsNot Nothing Then
                             If f_Dt.Columns.Contains(Replace(Replace(Replace(JsonString_Frag(0), """", "").ToString.Trim, "{", ""), "}", "")) = True Then
                                 If f_OnlyStructure = False Then
-                                    If Not (JsonString_Frag(1) = "" Or JsonString_Frag(1).ToString.ToUpper = "NULL") Then
+                                    If Not (JsonString_Frag(1) = "" Or JsonString_Frag(1).ToUpper = "NULL") Then
                                         ' The list is kept as ",a,b" and matched with commas on
                                         ' both sides, so "id" does not match inside "userid".
                                         If InStr(f_Sub_UpdatedColumnsSt & ",", "," & Replace(Replace(Replace(JsonString_Frag(0), """", "").ToString.Trim, "{", ""), "}", "") & ",", CompareMethod.Text) = 0 Then
@@ -666,7 +666,7 @@ Module Module1
                                         Dim NewRow_Our2 As DataRow = f_Dt.NewRow
                                         NewRow_Our2.ItemArray = NewRow_Our.ItemArray
                                         For Each ColInSub As String In Split(SubColumnName, ",")
-                                            If ColInSub.ToString <> "" AndAlso NewRow_Our2.Table.Columns.Contains(ColInSub) = True Then
+                                            If ColInSub <> "" AndAlso NewRow_Our2.Table.Columns.Contains(ColInSub) = True Then
                                                 NewRow_Our2(ColInSub) = f_SubDataRows(Sid).Item(ColInSub)
                                             End If
                                         Next
@@ -680,7 +680,7 @@ Module Module1
 
                                     Else
                                         For Each ColInSub As String In Split(SubColumnName, ",")
-                                            If ColInSub.ToString <> "" AndAlso NewRow_Our.Table.Columns.Contains(ColInSub) = True Then
+                                            If ColInSub <> "" AndAlso NewRow_Our.Table.Columns.Contains(ColInSub) = True Then
                                                 NewRow_Our(ColInSub) = f_SubDataRows(Sid).Item(ColInSub)
                                             End If
                                         Next
@@ -788,7 +788,7 @@ Module Module1
         ' The prefix is joined with an underscore, which produces names like Data_Status that Main
         ' reads.
         If f_SubHeading <> "" Then
-            f_ResultAr(0) = f_SubHeading & "_" & f_ResultAr(0).ToString
+            f_ResultAr(0) = f_SubHeading & "_" & f_ResultAr(0)
         End If
     End Sub
 
