@@ -1,7 +1,3 @@
-using System;
-using System.Collections.Generic;
-using System.Data;
-
 using System.Windows.Forms;
 
 namespace MessagingApp

@@ -1,14 +1,6 @@
 using System.Diagnostics;
-using System.Net.Http.Json;
-using MessagingApp.Properties;
-using OpenQA.Selenium;
-using OpenQA.Selenium.Chrome;
-using OpenQA.Selenium.Support.UI;
 using OfficeOpenXml;
-using Sipaa.Framework;
 using Newtonsoft.Json;
-using static System.Net.Mime.MediaTypeNames;
-using Image = System.Drawing.Image;
 using System.Windows.Forms;
 using MessagingApp.Classes;
 namespace MessagingApp
