@@ -17,7 +17,7 @@ namespace QRCODEGENERATOR
 {
     internal static class Module1
     {
-        private static string strSerUpdate;
+        private static string strArgument;
 
         [STAThread]
         public static void Main(string[] args)
@@ -38,10 +38,10 @@ namespace QRCODEGENERATOR
                 return;
             }
 
-            strSerUpdate = args[0];
+            strArgument = args[0];
 
             // Split string
-            string[] parts = strSerUpdate.Split('~');
+            string[] parts = strArgument.Split('~');
 
             // At least eight tilde-separated fields are expected; fewer makes the indexing throw.
             // The second field is not used.
@@ -54,11 +54,9 @@ namespace QRCODEGENERATOR
             string number = parts[7];
             string url = "com.example.inventorybizconnect";
 
-            strSerUpdate = recordType;
-
             // Only records whose first field is "Q" are turned into a QR code; any other first
             // field makes the program exit without output.
-            if (strSerUpdate == "Q")
+            if (recordType == "Q")
             {
                 var jsonObject = new Dictionary<string, string>();
                 jsonObject.Add("CdKey", key);
