@@ -290,7 +290,7 @@ FROM    tblEwayBill where InvID =" & InvId & ""
                             ' The quoted slashes keep "/" as the separator whatever the current
                             ' culture uses. The stored date is parsed with the current culture.
                             billItem.DocDate = Date.Parse(dtSales.Rows(0)("InvDate")).ToString("dd'/'MM'/'yyyy")
-                            billItem.TransType = 1
+                            billItem.TransType = EnumTransType.enumTRTRegular
                             billItem.FromGSTIN = mCompanyGSTIN
                             billItem.FromTrdName = mCompanyName
                             billItem.FromAddr1 = mCompanyAddr1
@@ -612,7 +612,7 @@ FROM    tblEwayBill where InvID =" & InvId & ""
                             billItem.DocType = docType
                             billItem.DocNo = dtSales.Rows(0)("InvNo").ToString()
                             billItem.DocDate = Date.Parse(dtSales.Rows(0)("InvDate")).ToString("dd'/'MM'/'yyyy")
-                            billItem.TransType = 1
+                            billItem.TransType = EnumTransType.enumTRTRegular
                             billItem.FromGSTIN = mCompanyGSTIN
                             billItem.FromTrdName = mCompanyName
                             billItem.FromAddr1 = mCompanyAddr1
