@@ -41,11 +41,8 @@ namespace MessagingApp
                     {
                         // Get the requested number of trailing digits from the cell number
                         var phoneNumber = cellNumber.Substring(cellNumber.Length - Digit);
-                        // Combine the country code with the phone number
-                        var updatedCellNumber = countryCode + phoneNumber;
-
-                        // Update the cell
-                        row.Cells[1].Value = updatedCellNumber;
+                        // Update the cell with the country code followed by the phone number
+                        row.Cells[1].Value = countryCode + phoneNumber;
                         // Reset the row highlight
                         row.DefaultCellStyle.BackColor = System.Drawing.Color.White;
                     }

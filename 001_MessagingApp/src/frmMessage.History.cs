@@ -11,14 +11,12 @@ namespace MessagingApp
         {
             // Each type is single-quoted and comma-separated, the same form as the multi-type list
             // used by allToolStripMenuItem_Click.
-            string types = "'customer'";
-            FetchingData(types);
+            FetchingData("'customer'");
         }
 
         private void toolStripMenuItem2_Click(object sender, EventArgs e)
         {
-            string types = "'supplier'";
-            FetchingData(types);
+            FetchingData("'supplier'");
         }
         private void tmnOutstandingCust_Click(object sender, EventArgs e)
         {
@@ -35,8 +33,7 @@ namespace MessagingApp
         }
         private void allToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            string types = "'customer', 'supplier', 'one time customer', 'onetime customer'";
-            FetchingData(types);
+            FetchingData("'customer', 'supplier', 'one time customer', 'onetime customer'");
         }
 
         private void tglApiMode_CheckedChanged(object sender, EventArgs e)
@@ -196,8 +193,7 @@ namespace MessagingApp
                 }
 
                 // Save the package to the provided file path
-                FileInfo fileInfo = new FileInfo(filePath);
-                excelPackage.SaveAs(fileInfo);
+                excelPackage.SaveAs(new FileInfo(filePath));
             }
             DialogResult result = MessageBox.Show("Data exported successfully to: " + filePath + "\n\nClear the list?", "Export Complete", MessageBoxButtons.YesNo, MessageBoxIcon.Information);
             if (result == DialogResult.Yes)
@@ -215,7 +211,7 @@ namespace MessagingApp
             if (File.Exists(jsonFilePath))
             {
                 string jsonData = File.ReadAllText(jsonFilePath);
-                messageHistories = JsonConvert.DeserializeObject<List<MessagingApp.Classes.clsMessageHistory>>(jsonData) ?? new List<MessagingApp.Classes.clsMessageHistory>();
+                messageHistories = JsonConvert.DeserializeObject<List<clsMessageHistory>>(jsonData) ?? new List<clsMessageHistory>();
 
                 // Keeps entries dated within one day before now.
                 var lastWeekMessages = messageHistories
@@ -225,7 +221,7 @@ namespace MessagingApp
                 FillDataGrid(lastWeekMessages);
             }
         }
-        private void FillDataGrid(List<MessagingApp.Classes.clsMessageHistory> messages)
+        private void FillDataGrid(List<clsMessageHistory> messages)
         {
             dgvMessageHistory.Rows.Clear();
 
@@ -276,7 +272,7 @@ namespace MessagingApp
             panel7.SendToBack();
         }
 
-        private MessagingApp.Classes.clsMessageHistory GetSelectedMessage(int Rowindex)
+        private clsMessageHistory GetSelectedMessage(int Rowindex)
         {
             DataGridViewRow row = dgvMessageHistory.Rows[Rowindex];
 
@@ -299,7 +295,7 @@ namespace MessagingApp
             return selectedHistory;
         }
 
-        private MessagingApp.Classes.clsMessageHistory GetSelectedCustomer(int Rowindex)
+        private clsMessageHistory GetSelectedCustomer(int Rowindex)
         {
             DataGridViewRow row = dgvCustdtls.Rows[Rowindex];
 
@@ -433,7 +429,7 @@ namespace MessagingApp
                 string jsonData = File.ReadAllText(jsonFilePath);
                 // This re-reads the file on every call and replaces messageHistories, which
                 // GetSelectedMessage and GetSelectedCustomer then search.
-                messageHistories = JsonConvert.DeserializeObject<List<MessagingApp.Classes.clsMessageHistory>>(jsonData) ?? new List<MessagingApp.Classes.clsMessageHistory>();
+                messageHistories = JsonConvert.DeserializeObject<List<clsMessageHistory>>(jsonData) ?? new List<clsMessageHistory>();
 
                 var filteredMessages = messageHistories
                     .Where(m => m.Date >= DateTime.Now.AddDays(days))
@@ -506,7 +502,7 @@ namespace MessagingApp
             if (File.Exists(jsonFilePath))
             {
                 string jsonData = File.ReadAllText(jsonFilePath);
-                messageHistories = JsonConvert.DeserializeObject<List<MessagingApp.Classes.clsMessageHistory>>(jsonData) ?? new List<MessagingApp.Classes.clsMessageHistory>();
+                messageHistories = JsonConvert.DeserializeObject<List<clsMessageHistory>>(jsonData) ?? new List<clsMessageHistory>();
                 var filteredMessages = messageHistories
                 .Where(m => m.Date.Month == month && m.Date.Year == year)
                 .ToList();
@@ -695,9 +691,8 @@ namespace MessagingApp
 
         private void txtMobileNo_TextChanged(object sender, EventArgs e)
         {
-            string input = txtMobileNo.Text;
             string numericString = string.Empty;
-            foreach (char c in input)
+            foreach (char c in txtMobileNo.Text)
             {
                 if (char.IsDigit(c))
                 {

@@ -138,13 +138,11 @@ namespace MessagingApp
                         // stay a single argument.
                         string phoneNumber = contact.Replace("+", "");
 
-                        string arguments = $"F Y {InstanceId} {phoneNumber} \"{filePath}\"";
-
                         try
                         {
                             ProcessStartInfo startInfo = new ProcessStartInfo();
                             startInfo.FileName = notificationAppPath;
-                            startInfo.Arguments = arguments;
+                            startInfo.Arguments = $"F Y {InstanceId} {phoneNumber} \"{filePath}\"";
 
                             startInfo.WindowStyle = ProcessWindowStyle.Hidden;
 
@@ -395,9 +393,7 @@ namespace MessagingApp
         private void StartTimer(int contactCount)
         {
            
-            int totalSeconds = contactCount * 5;
-
-            remainingTime = TimeSpan.FromSeconds(totalSeconds);
+            remainingTime = TimeSpan.FromSeconds(contactCount * 5);
             lblExpectedTime.Text = $"Expected Time = {remainingTime:hh\\:mm\\:ss}";
 
             timer?.Dispose();
@@ -493,8 +489,7 @@ namespace MessagingApp
             int r = Statusrows++;
             try
             {
-                string baseUrl = Properties.Settings.Default.WhatsAppWebUrl + "send?phone=" + phoneNumber + "&text=" + Uri.EscapeDataString(message);
-                driver.Navigate().GoToUrl(baseUrl);
+                driver.Navigate().GoToUrl(Properties.Settings.Default.WhatsAppWebUrl + "send?phone=" + phoneNumber + "&text=" + Uri.EscapeDataString(message));
                 WebDriverWait wait = new WebDriverWait(driver, TimeSpan.FromSeconds(10));
                 try
                 {
@@ -593,7 +588,7 @@ namespace MessagingApp
            
                 // This is informational only: the import always continues after the dialog is
                 // closed.
-                DialogResult result = MessageBox.Show("The customer data import Excel file must have two columns: the first column for the customer name, and the second column for the mobile number.\n\nImportant Note: The mobile number must include the country code with the '+' symbol.",
+                MessageBox.Show("The customer data import Excel file must have two columns: the first column for the customer name, and the second column for the mobile number.\n\nImportant Note: The mobile number must include the country code with the '+' symbol.",
                                                       "Information",
                                                       MessageBoxButtons.OK,
                                                       MessageBoxIcon.Information);
@@ -635,11 +630,7 @@ namespace MessagingApp
                         {
                             // Text is the cell's displayed value, so the number's cell format decides
                             // what is sent.
-                            string cellValue1 = worksheet.Cells[row, 1].Text;
-                            string cellValue2 = worksheet.Cells[row, 2].Text;
-
-
-                            dgvCustomers.Rows.Add(cellValue1, cellValue2);
+                            dgvCustomers.Rows.Add(worksheet.Cells[row, 1].Text, worksheet.Cells[row, 2].Text);
                             label5.Text = "Numbers to Send = " + dgvCustomers.RowCount.ToString();
                         }
                     }
@@ -809,7 +800,7 @@ namespace MessagingApp
             }
             else
             {
-                DialogResult dialogResult = MessageBox.Show("Server Does Not Exist", "Error", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning);
+                MessageBox.Show("Server Does Not Exist", "Error", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning);
             }
         }
 
@@ -877,7 +868,7 @@ namespace MessagingApp
             }
             else
             {
-                DialogResult dialogResult = MessageBox.Show("Server Does Not Exist", "Error", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning);
+                MessageBox.Show("Server Does Not Exist", "Error", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning);
             }
         }
 
@@ -920,8 +911,7 @@ namespace MessagingApp
         private void toolStripMenuItem1_Click(object sender, EventArgs e)
         {
             // The quotes around each name are stripped in FetchingData before binding.
-            string OnetimeCust = "'one time customer','onetime customer'";
-            FetchingData(OnetimeCust);
+            FetchingData("'one time customer','onetime customer'");
         }
 
     }
