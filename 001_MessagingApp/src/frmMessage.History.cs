@@ -214,11 +214,11 @@ namespace MessagingApp
                 messageHistories = JsonConvert.DeserializeObject<List<clsMessageHistory>>(jsonData) ?? new List<clsMessageHistory>();
 
                 // Keeps entries dated within one day before now.
-                var lastWeekMessages = messageHistories
+                var lastDayMessages = messageHistories
                     .Where(m => m.Date >= DateTime.Now.AddDays(-1))
                     .ToList();
 
-                FillDataGrid(lastWeekMessages);
+                FillDataGrid(lastDayMessages);
             }
         }
         private void FillDataGrid(List<clsMessageHistory> messages)
@@ -750,29 +750,29 @@ namespace MessagingApp
             }
         }
 
-        private List<(string ContactNo, string Message)> GetContactsAndMessagesFromDataGridView()
+        private List<(string ContactNo, string CurrentBalance)> GetContactsAndBalancesFromDataGridView()
         {
-            var contactMessages = new List<(string ContactNo, string Message)>();
+            var contactBalances = new List<(string ContactNo, string CurrentBalance)>();
 
-            // The DataGridView holds the contact numbers in the second column and the message in the third column
+            // The DataGridView holds the contact numbers in the second column and the current balance in the third column
             foreach (DataGridViewRow row in dgvCustomers.Rows)
             {
                 // The grid's placeholder new row is skipped.
                 if (!row.IsNewRow)
                 {
                     string contactNo = row.Cells[1].Value?.ToString();
-                    string message = row.Cells[2].Value?.ToString();
+                    string currentBalance = row.Cells[2].Value?.ToString();
 
-                    // Rows missing either a number (column 1) or a message (column 2) are left
+                    // Rows missing either a number (column 1) or a balance (column 2) are left
                     // out.
-                    if (!string.IsNullOrEmpty(contactNo) && !string.IsNullOrEmpty(message))
+                    if (!string.IsNullOrEmpty(contactNo) && !string.IsNullOrEmpty(currentBalance))
                     {
-                        contactMessages.Add((ContactNo: contactNo, Message: message));
+                        contactBalances.Add((ContactNo: contactNo, CurrentBalance: currentBalance));
                     }
                 }
             }
 
-            return contactMessages;
+            return contactBalances;
         }
 
         private void toolStripMenuItem3_Click(object sender, EventArgs e)

@@ -173,9 +173,9 @@ namespace MessagingApp
                     // that row's balance.
                     if (dgvCustomers.Columns["clnCurrentBalance"] != null)
                     {
-                        List<(string phoneNumber, string currentBalance)> contactsAndMessages = GetContactsAndMessagesFromDataGridView();
+                        List<(string phoneNumber, string currentBalance)> contactsAndBalances = GetContactsAndBalancesFromDataGridView();
 
-                        foreach (var entry in contactsAndMessages)
+                        foreach (var entry in contactsAndBalances)
                         {
                             string personalizedMessage = GenerateMessage(message, entry.currentBalance);
                             // The row index is taken before the request, so a failed request still
@@ -286,7 +286,7 @@ namespace MessagingApp
                 string message = txtMessage.Text;
                 if (dgvCustomers.Columns["clnCurrentBalance"] != null)
                 {
-                    List<(string phoneNumber, string currentBalance)> contactsAndMessages = GetContactsAndMessagesFromDataGridView();
+                    List<(string phoneNumber, string currentBalance)> contactsAndBalances = GetContactsAndBalancesFromDataGridView();
                     int count = contacts.Length;
 
                     
@@ -294,7 +294,7 @@ namespace MessagingApp
                     // contacts give 60 s, shown as "00:01:00". The count is recomputed after every
                     // send.
                     StartTimer(count);
-                    foreach (var entry in contactsAndMessages)
+                    foreach (var entry in contactsAndBalances)
                     {
                         string personalizedMessage = GenerateMessage(message, entry.currentBalance);
                         SendedMessage = personalizedMessage;
@@ -733,12 +733,12 @@ namespace MessagingApp
             Close();
         }
 
-        private void FetchingData(string OnetimeCust)
+        private void FetchingData(string groupList)
         {
             if (!string.IsNullOrEmpty(SqlServerName) && !string.IsNullOrEmpty(CompanyCode))
             {
                 string connectionString = $"Data Source={SqlServerName};Initial Catalog={CompanyCode};Persist Security Info=True;User ID=sa;Password=YOUR_PASSWORD;";
-                string[] groupNames = (OnetimeCust ?? "").Split(',');
+                string[] groupNames = (groupList ?? "").Split(',');
                 string[] groupParams = new string[groupNames.Length];
                 for (int i = 0; i < groupNames.Length; i++)
                 {
