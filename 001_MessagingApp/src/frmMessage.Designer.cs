@@ -18,15 +18,15 @@ namespace MessagingApp
             this.menuStrip1 = new System.Windows.Forms.MenuStrip();
             this.tmnContacts = new System.Windows.Forms.ToolStripMenuItem();
             this.customerToolStripMenuItem = new System.Windows.Forms.ToolStripMenuItem();
-            this.toolStripMenuItem2 = new System.Windows.Forms.ToolStripMenuItem();
-            this.toolStripMenuItem1 = new System.Windows.Forms.ToolStripMenuItem();
+            this.supplierToolStripMenuItem = new System.Windows.Forms.ToolStripMenuItem();
+            this.oneTimeCustomerToolStripMenuItem = new System.Windows.Forms.ToolStripMenuItem();
             this.allToolStripMenuItem = new System.Windows.Forms.ToolStripMenuItem();
             this.tmnOutstandingCust = new System.Windows.Forms.ToolStripMenuItem();
             this.tmnEditList = new System.Windows.Forms.ToolStripMenuItem();
-            this.toolStripMenuItem3 = new System.Windows.Forms.ToolStripMenuItem();
+            this.countryCodeToolStripMenuItem = new System.Windows.Forms.ToolStripMenuItem();
             this.removeDuplicateToolStripMenuItem = new System.Windows.Forms.ToolStripMenuItem();
-            this.panel1 = new System.Windows.Forms.Panel();
-            this.label5 = new System.Windows.Forms.Label();
+            this.pnlMain = new System.Windows.Forms.Panel();
+            this.lblNumbersToSend = new System.Windows.Forms.Label();
             this.dgvCustomers = new System.Windows.Forms.DataGridView();
             this.clnCustName = new System.Windows.Forms.DataGridViewTextBoxColumn();
             this.clnMobileNo = new System.Windows.Forms.DataGridViewTextBoxColumn();
@@ -35,20 +35,20 @@ namespace MessagingApp
             this.btnAlldelete = new System.Windows.Forms.Button();
             this.cmbCountryCode = new System.Windows.Forms.ComboBox();
             this.txtMobileNo = new System.Windows.Forms.TextBox();
-            this.button1 = new Sipaa.Framework.SButton();
+            this.btnConnect = new Sipaa.Framework.SButton();
             this.btnDisconnect = new System.Windows.Forms.Button();
             this.tglApiMode = new System.Windows.Forms.CheckBox();
-            this.label6 = new System.Windows.Forms.Label();
+            this.lblApiMode = new System.Windows.Forms.Label();
             this.txtMessage = new System.Windows.Forms.RichTextBox();
             this.btnBold = new System.Windows.Forms.Button();
             this.btnItalic = new System.Windows.Forms.Button();
             this.btnImoji = new System.Windows.Forms.Button();
             this.btnTxtMessageClear = new System.Windows.Forms.Button();
             this.btnAttachments = new System.Windows.Forms.Button();
-            this.sButton1 = new Sipaa.Framework.SButton();
-            this.sButton2 = new Sipaa.Framework.SButton();
+            this.btnPdf = new Sipaa.Framework.SButton();
+            this.btnImageVideo = new Sipaa.Framework.SButton();
             this.lblAttachmentPath = new System.Windows.Forms.Label();
-            this.button2 = new System.Windows.Forms.Button();
+            this.btnSend = new System.Windows.Forms.Button();
             this.lblExpectedTime = new System.Windows.Forms.Label();
             this.btnMessageHistory = new System.Windows.Forms.Button();
             this.btnClose = new System.Windows.Forms.Button();
@@ -56,12 +56,12 @@ namespace MessagingApp
             this.clnHistoryDate = new System.Windows.Forms.DataGridViewTextBoxColumn();
             this.clnHistoryMessage = new System.Windows.Forms.DataGridViewTextBoxColumn();
             this.btnHistoryView = new System.Windows.Forms.DataGridViewButtonColumn();
-            this.panel3 = new System.Windows.Forms.Panel();
+            this.pnlStatus = new System.Windows.Forms.Panel();
             this.dgvStatus = new System.Windows.Forms.DataGridView();
             this.columnCustname = new System.Windows.Forms.DataGridViewTextBoxColumn();
             this.ColumnMobile = new System.Windows.Forms.DataGridViewTextBoxColumn();
             this.ColumnStatus = new System.Windows.Forms.DataGridViewTextBoxColumn();
-            this.panel7 = new System.Windows.Forms.Panel();
+            this.pnlHistory = new System.Windows.Forms.Panel();
             this.menuStrip2 = new System.Windows.Forms.MenuStrip();
             this.LastWeek = new System.Windows.Forms.ToolStripMenuItem();
             this.btnLastMonth = new System.Windows.Forms.ToolStripMenuItem();
@@ -79,7 +79,7 @@ namespace MessagingApp
             this.tmnNovember = new System.Windows.Forms.ToolStripMenuItem();
             this.tmnDecember = new System.Windows.Forms.ToolStripMenuItem();
             this.txtCustSearch = new System.Windows.Forms.TextBox();
-            this.btnPanel7Close = new System.Windows.Forms.Button();
+            this.btnHistoryClose = new System.Windows.Forms.Button();
             this.tblHistory = new System.Windows.Forms.TableLayoutPanel();
             this.dgvCustdtls = new System.Windows.Forms.DataGridView();
             this.HistoryCustName = new System.Windows.Forms.DataGridViewTextBoxColumn();
@@ -95,22 +95,22 @@ namespace MessagingApp
             this.txtCountryCode = new System.Windows.Forms.TextBox();
             this.txtMobileNoDigit = new System.Windows.Forms.TextBox();
             this.btnCountryCodeEnter = new System.Windows.Forms.Button();
-            this.pictureBox2 = new System.Windows.Forms.PictureBox();
+            this.picCountryClose = new System.Windows.Forms.PictureBox();
             this.panelProgress = new System.Windows.Forms.Panel();
             this.progressBar1 = new System.Windows.Forms.ProgressBar();
             this.menuStrip1.SuspendLayout();
-            this.panel1.SuspendLayout();
+            this.pnlMain.SuspendLayout();
             ((System.ComponentModel.ISupportInitialize)(this.dgvCustomers)).BeginInit();
             ((System.ComponentModel.ISupportInitialize)(this.dgvMessageHistory)).BeginInit();
-            this.panel3.SuspendLayout();
+            this.pnlStatus.SuspendLayout();
             ((System.ComponentModel.ISupportInitialize)(this.dgvStatus)).BeginInit();
-            this.panel7.SuspendLayout();
+            this.pnlHistory.SuspendLayout();
             this.menuStrip2.SuspendLayout();
             this.tblHistory.SuspendLayout();
             ((System.ComponentModel.ISupportInitialize)(this.dgvCustdtls)).BeginInit();
             this.tblResent.SuspendLayout();
             this.pnlCountry.SuspendLayout();
-            ((System.ComponentModel.ISupportInitialize)(this.pictureBox2)).BeginInit();
+            ((System.ComponentModel.ISupportInitialize)(this.picCountryClose)).BeginInit();
             this.panelProgress.SuspendLayout();
             this.SuspendLayout();
             // 
@@ -128,8 +128,8 @@ namespace MessagingApp
             // 
             this.tmnContacts.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
             this.customerToolStripMenuItem,
-            this.toolStripMenuItem2,
-            this.toolStripMenuItem1,
+            this.supplierToolStripMenuItem,
+            this.oneTimeCustomerToolStripMenuItem,
             this.allToolStripMenuItem,
             this.tmnOutstandingCust});
             this.tmnContacts.Name = "tmnContacts";
@@ -141,17 +141,17 @@ namespace MessagingApp
             this.customerToolStripMenuItem.Text = "Customer";
             this.customerToolStripMenuItem.Click += new System.EventHandler(this.customerToolStripMenuItem_Click);
             // 
-            // toolStripMenuItem2
+            // supplierToolStripMenuItem
             // 
-            this.toolStripMenuItem2.Name = "toolStripMenuItem2";
-            this.toolStripMenuItem2.Text = "Supplier";
-            this.toolStripMenuItem2.Click += new System.EventHandler(this.toolStripMenuItem2_Click);
+            this.supplierToolStripMenuItem.Name = "supplierToolStripMenuItem";
+            this.supplierToolStripMenuItem.Text = "Supplier";
+            this.supplierToolStripMenuItem.Click += new System.EventHandler(this.supplierToolStripMenuItem_Click);
             // 
-            // toolStripMenuItem1
+            // oneTimeCustomerToolStripMenuItem
             // 
-            this.toolStripMenuItem1.Name = "toolStripMenuItem1";
-            this.toolStripMenuItem1.Text = "One Time Customer";
-            this.toolStripMenuItem1.Click += new System.EventHandler(this.toolStripMenuItem1_Click);
+            this.oneTimeCustomerToolStripMenuItem.Name = "oneTimeCustomerToolStripMenuItem";
+            this.oneTimeCustomerToolStripMenuItem.Text = "One Time Customer";
+            this.oneTimeCustomerToolStripMenuItem.Click += new System.EventHandler(this.oneTimeCustomerToolStripMenuItem_Click);
             // 
             // allToolStripMenuItem
             // 
@@ -168,16 +168,16 @@ namespace MessagingApp
             // tmnEditList
             // 
             this.tmnEditList.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
-            this.toolStripMenuItem3,
+            this.countryCodeToolStripMenuItem,
             this.removeDuplicateToolStripMenuItem});
             this.tmnEditList.Name = "tmnEditList";
             this.tmnEditList.Text = "Edit List";
             // 
-            // toolStripMenuItem3
+            // countryCodeToolStripMenuItem
             // 
-            this.toolStripMenuItem3.Name = "toolStripMenuItem3";
-            this.toolStripMenuItem3.Text = "Country Code";
-            this.toolStripMenuItem3.Click += new System.EventHandler(this.toolStripMenuItem3_Click);
+            this.countryCodeToolStripMenuItem.Name = "countryCodeToolStripMenuItem";
+            this.countryCodeToolStripMenuItem.Text = "Country Code";
+            this.countryCodeToolStripMenuItem.Click += new System.EventHandler(this.countryCodeToolStripMenuItem_Click);
             // 
             // removeDuplicateToolStripMenuItem
             // 
@@ -185,48 +185,48 @@ namespace MessagingApp
             this.removeDuplicateToolStripMenuItem.Text = "Remove Duplicate";
             this.removeDuplicateToolStripMenuItem.Click += new System.EventHandler(this.removeDuplicateToolStripMenuItem_Click);
             // 
-            // panel1
+            // pnlMain
             // 
-            this.panel1.Anchor = ((System.Windows.Forms.AnchorStyles)((((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Bottom) 
+            this.pnlMain.Anchor = ((System.Windows.Forms.AnchorStyles)((((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Bottom) 
             | System.Windows.Forms.AnchorStyles.Left) 
             | System.Windows.Forms.AnchorStyles.Right)));
-            this.panel1.BackColor = System.Drawing.Color.White;
-            this.panel1.Controls.Add(this.label5);
-            this.panel1.Controls.Add(this.dgvCustomers);
-            this.panel1.Controls.Add(this.btnImport);
-            this.panel1.Controls.Add(this.btnExport);
-            this.panel1.Controls.Add(this.btnAlldelete);
-            this.panel1.Controls.Add(this.cmbCountryCode);
-            this.panel1.Controls.Add(this.txtMobileNo);
-            this.panel1.Controls.Add(this.button1);
-            this.panel1.Controls.Add(this.btnDisconnect);
-            this.panel1.Controls.Add(this.tglApiMode);
-            this.panel1.Controls.Add(this.label6);
-            this.panel1.Controls.Add(this.txtMessage);
-            this.panel1.Controls.Add(this.btnBold);
-            this.panel1.Controls.Add(this.btnItalic);
-            this.panel1.Controls.Add(this.btnImoji);
-            this.panel1.Controls.Add(this.btnTxtMessageClear);
-            this.panel1.Controls.Add(this.btnAttachments);
-            this.panel1.Controls.Add(this.sButton1);
-            this.panel1.Controls.Add(this.sButton2);
-            this.panel1.Controls.Add(this.lblAttachmentPath);
-            this.panel1.Controls.Add(this.button2);
-            this.panel1.Controls.Add(this.lblExpectedTime);
-            this.panel1.Controls.Add(this.btnMessageHistory);
-            this.panel1.Controls.Add(this.btnClose);
-            this.panel1.Controls.Add(this.dgvMessageHistory);
-            this.panel1.Location = new System.Drawing.Point(0, 24);
-            this.panel1.Name = "panel1";
-            this.panel1.Size = new System.Drawing.Size(1000, 616);
-            this.panel1.TabIndex = 1;
+            this.pnlMain.BackColor = System.Drawing.Color.White;
+            this.pnlMain.Controls.Add(this.lblNumbersToSend);
+            this.pnlMain.Controls.Add(this.dgvCustomers);
+            this.pnlMain.Controls.Add(this.btnImport);
+            this.pnlMain.Controls.Add(this.btnExport);
+            this.pnlMain.Controls.Add(this.btnAlldelete);
+            this.pnlMain.Controls.Add(this.cmbCountryCode);
+            this.pnlMain.Controls.Add(this.txtMobileNo);
+            this.pnlMain.Controls.Add(this.btnConnect);
+            this.pnlMain.Controls.Add(this.btnDisconnect);
+            this.pnlMain.Controls.Add(this.tglApiMode);
+            this.pnlMain.Controls.Add(this.lblApiMode);
+            this.pnlMain.Controls.Add(this.txtMessage);
+            this.pnlMain.Controls.Add(this.btnBold);
+            this.pnlMain.Controls.Add(this.btnItalic);
+            this.pnlMain.Controls.Add(this.btnImoji);
+            this.pnlMain.Controls.Add(this.btnTxtMessageClear);
+            this.pnlMain.Controls.Add(this.btnAttachments);
+            this.pnlMain.Controls.Add(this.btnPdf);
+            this.pnlMain.Controls.Add(this.btnImageVideo);
+            this.pnlMain.Controls.Add(this.lblAttachmentPath);
+            this.pnlMain.Controls.Add(this.btnSend);
+            this.pnlMain.Controls.Add(this.lblExpectedTime);
+            this.pnlMain.Controls.Add(this.btnMessageHistory);
+            this.pnlMain.Controls.Add(this.btnClose);
+            this.pnlMain.Controls.Add(this.dgvMessageHistory);
+            this.pnlMain.Location = new System.Drawing.Point(0, 24);
+            this.pnlMain.Name = "pnlMain";
+            this.pnlMain.Size = new System.Drawing.Size(1000, 616);
+            this.pnlMain.TabIndex = 1;
             // 
-            // label5
+            // lblNumbersToSend
             // 
-            this.label5.AutoSize = true;
-            this.label5.Location = new System.Drawing.Point(12, 10);
-            this.label5.Name = "label5";
-            this.label5.Text = "Numbers to Send";
+            this.lblNumbersToSend.AutoSize = true;
+            this.lblNumbersToSend.Location = new System.Drawing.Point(12, 10);
+            this.lblNumbersToSend.Name = "lblNumbersToSend";
+            this.lblNumbersToSend.Text = "Numbers to Send";
             // 
             // dgvCustomers
             // 
@@ -301,18 +301,18 @@ namespace MessagingApp
             this.txtMobileNo.TabIndex = 6;
             this.txtMobileNo.TextChanged += new System.EventHandler(this.txtMobileNo_TextChanged);
             // 
-            // button1
+            // btnConnect
             // 
-            this.button1.BackColor = System.Drawing.Color.White;
-            this.button1.BorderColor = System.Drawing.Color.Red;
-            this.button1.ForeColor = System.Drawing.Color.Red;
-            this.button1.Location = new System.Drawing.Point(470, 10);
-            this.button1.Name = "button1";
-            this.button1.Size = new System.Drawing.Size(150, 30);
-            this.button1.TabIndex = 7;
-            this.button1.Text = "Connect WhatsApp";
-            this.button1.UseVisualStyleBackColor = false;
-            this.button1.Click += new System.EventHandler(this.button1_Click);
+            this.btnConnect.BackColor = System.Drawing.Color.White;
+            this.btnConnect.BorderColor = System.Drawing.Color.Red;
+            this.btnConnect.ForeColor = System.Drawing.Color.Red;
+            this.btnConnect.Location = new System.Drawing.Point(470, 10);
+            this.btnConnect.Name = "btnConnect";
+            this.btnConnect.Size = new System.Drawing.Size(150, 30);
+            this.btnConnect.TabIndex = 7;
+            this.btnConnect.Text = "Connect WhatsApp";
+            this.btnConnect.UseVisualStyleBackColor = false;
+            this.btnConnect.Click += new System.EventHandler(this.btnConnect_Click);
             // 
             // btnDisconnect
             // 
@@ -333,13 +333,13 @@ namespace MessagingApp
             this.tglApiMode.Text = "API Mode";
             this.tglApiMode.CheckedChanged += new System.EventHandler(this.tglApiMode_CheckedChanged);
             // 
-            // label6
+            // lblApiMode
             // 
-            this.label6.AutoSize = true;
-            this.label6.ForeColor = System.Drawing.Color.DarkGray;
-            this.label6.Location = new System.Drawing.Point(850, 18);
-            this.label6.Name = "label6";
-            this.label6.Text = "Api Mode Disable";
+            this.lblApiMode.AutoSize = true;
+            this.lblApiMode.ForeColor = System.Drawing.Color.DarkGray;
+            this.lblApiMode.Location = new System.Drawing.Point(850, 18);
+            this.lblApiMode.Name = "lblApiMode";
+            this.lblApiMode.Text = "Api Mode Disable";
             // 
             // txtMessage
             // 
@@ -397,31 +397,31 @@ namespace MessagingApp
             this.btnAttachments.Click += new System.EventHandler(this.btnAttachments_Click);
             this.btnAttachments.MouseHover += new System.EventHandler(this.btnAttachments_MouseHover);
             // 
-            // sButton1
+            // btnPdf
             // 
-            this.sButton1.BackColor = System.Drawing.Color.White;
-            this.sButton1.BorderColor = System.Drawing.Color.DarkGray;
-            this.sButton1.Location = new System.Drawing.Point(580, 296);
-            this.sButton1.Name = "sButton1";
-            this.sButton1.Size = new System.Drawing.Size(100, 30);
-            this.sButton1.TabIndex = 16;
-            this.sButton1.Text = "PDF";
-            this.sButton1.UseVisualStyleBackColor = false;
-            this.sButton1.Click += new System.EventHandler(this.sButton1_Click);
-            this.sButton1.MouseEnter += new System.EventHandler(this.sButton1_MouseEnter);
+            this.btnPdf.BackColor = System.Drawing.Color.White;
+            this.btnPdf.BorderColor = System.Drawing.Color.DarkGray;
+            this.btnPdf.Location = new System.Drawing.Point(580, 296);
+            this.btnPdf.Name = "btnPdf";
+            this.btnPdf.Size = new System.Drawing.Size(100, 30);
+            this.btnPdf.TabIndex = 16;
+            this.btnPdf.Text = "PDF";
+            this.btnPdf.UseVisualStyleBackColor = false;
+            this.btnPdf.Click += new System.EventHandler(this.btnPdf_Click);
+            this.btnPdf.MouseEnter += new System.EventHandler(this.btnPdf_MouseEnter);
             // 
-            // sButton2
+            // btnImageVideo
             // 
-            this.sButton2.BackColor = System.Drawing.Color.White;
-            this.sButton2.BorderColor = System.Drawing.Color.DarkGray;
-            this.sButton2.Location = new System.Drawing.Point(690, 296);
-            this.sButton2.Name = "sButton2";
-            this.sButton2.Size = new System.Drawing.Size(100, 30);
-            this.sButton2.TabIndex = 17;
-            this.sButton2.Text = "Image / Video";
-            this.sButton2.UseVisualStyleBackColor = false;
-            this.sButton2.Click += new System.EventHandler(this.sButton2_Click);
-            this.sButton2.MouseEnter += new System.EventHandler(this.sButton2_MouseEnter);
+            this.btnImageVideo.BackColor = System.Drawing.Color.White;
+            this.btnImageVideo.BorderColor = System.Drawing.Color.DarkGray;
+            this.btnImageVideo.Location = new System.Drawing.Point(690, 296);
+            this.btnImageVideo.Name = "btnImageVideo";
+            this.btnImageVideo.Size = new System.Drawing.Size(100, 30);
+            this.btnImageVideo.TabIndex = 17;
+            this.btnImageVideo.Text = "Image / Video";
+            this.btnImageVideo.UseVisualStyleBackColor = false;
+            this.btnImageVideo.Click += new System.EventHandler(this.btnImageVideo_Click);
+            this.btnImageVideo.MouseEnter += new System.EventHandler(this.btnImageVideo_MouseEnter);
             // 
             // lblAttachmentPath
             // 
@@ -430,14 +430,14 @@ namespace MessagingApp
             this.lblAttachmentPath.Name = "lblAttachmentPath";
             this.lblAttachmentPath.Text = "";
             // 
-            // button2
+            // btnSend
             // 
-            this.button2.Location = new System.Drawing.Point(880, 296);
-            this.button2.Name = "button2";
-            this.button2.Size = new System.Drawing.Size(100, 30);
-            this.button2.TabIndex = 18;
-            this.button2.Text = "Send";
-            this.button2.Click += new System.EventHandler(this.button2_ClickAsync);
+            this.btnSend.Location = new System.Drawing.Point(880, 296);
+            this.btnSend.Name = "btnSend";
+            this.btnSend.Size = new System.Drawing.Size(100, 30);
+            this.btnSend.TabIndex = 18;
+            this.btnSend.Text = "Send";
+            this.btnSend.Click += new System.EventHandler(this.btnSend_ClickAsync);
             // 
             // lblExpectedTime
             // 
@@ -499,17 +499,17 @@ namespace MessagingApp
             this.btnHistoryView.Name = "btnHistoryView";
             this.btnHistoryView.Width = 70;
             // 
-            // panel3
+            // pnlStatus
             // 
-            this.panel3.Anchor = ((System.Windows.Forms.AnchorStyles)((((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Bottom) 
+            this.pnlStatus.Anchor = ((System.Windows.Forms.AnchorStyles)((((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Bottom) 
             | System.Windows.Forms.AnchorStyles.Left) 
             | System.Windows.Forms.AnchorStyles.Right)));
-            this.panel3.BackColor = System.Drawing.Color.White;
-            this.panel3.Controls.Add(this.dgvStatus);
-            this.panel3.Location = new System.Drawing.Point(0, 24);
-            this.panel3.Name = "panel3";
-            this.panel3.Size = new System.Drawing.Size(1000, 616);
-            this.panel3.TabIndex = 2;
+            this.pnlStatus.BackColor = System.Drawing.Color.White;
+            this.pnlStatus.Controls.Add(this.dgvStatus);
+            this.pnlStatus.Location = new System.Drawing.Point(0, 24);
+            this.pnlStatus.Name = "pnlStatus";
+            this.pnlStatus.Size = new System.Drawing.Size(1000, 616);
+            this.pnlStatus.TabIndex = 2;
             // 
             // dgvStatus
             // 
@@ -542,22 +542,22 @@ namespace MessagingApp
             this.ColumnStatus.Name = "ColumnStatus";
             this.ColumnStatus.Width = 200;
             // 
-            // panel7
+            // pnlHistory
             // 
-            this.panel7.Anchor = ((System.Windows.Forms.AnchorStyles)((((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Bottom) 
+            this.pnlHistory.Anchor = ((System.Windows.Forms.AnchorStyles)((((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Bottom) 
             | System.Windows.Forms.AnchorStyles.Left) 
             | System.Windows.Forms.AnchorStyles.Right)));
-            this.panel7.BackColor = System.Drawing.Color.White;
-            this.panel7.Controls.Add(this.tblHistory);
-            this.panel7.Controls.Add(this.txtMeassageHistory);
-            this.panel7.Controls.Add(this.tblResent);
-            this.panel7.Controls.Add(this.txtCustSearch);
-            this.panel7.Controls.Add(this.btnPanel7Close);
-            this.panel7.Controls.Add(this.menuStrip2);
-            this.panel7.Location = new System.Drawing.Point(0, 24);
-            this.panel7.Name = "panel7";
-            this.panel7.Size = new System.Drawing.Size(1000, 616);
-            this.panel7.TabIndex = 3;
+            this.pnlHistory.BackColor = System.Drawing.Color.White;
+            this.pnlHistory.Controls.Add(this.tblHistory);
+            this.pnlHistory.Controls.Add(this.txtMeassageHistory);
+            this.pnlHistory.Controls.Add(this.tblResent);
+            this.pnlHistory.Controls.Add(this.txtCustSearch);
+            this.pnlHistory.Controls.Add(this.btnHistoryClose);
+            this.pnlHistory.Controls.Add(this.menuStrip2);
+            this.pnlHistory.Location = new System.Drawing.Point(0, 24);
+            this.pnlHistory.Name = "pnlHistory";
+            this.pnlHistory.Size = new System.Drawing.Size(1000, 616);
+            this.pnlHistory.TabIndex = 3;
             // 
             // menuStrip2
             // 
@@ -680,14 +680,14 @@ namespace MessagingApp
             this.txtCustSearch.TabIndex = 1;
             this.txtCustSearch.TextChanged += new System.EventHandler(this.txtCustSearch_TextChanged);
             // 
-            // btnPanel7Close
+            // btnHistoryClose
             // 
-            this.btnPanel7Close.Location = new System.Drawing.Point(900, 32);
-            this.btnPanel7Close.Name = "btnPanel7Close";
-            this.btnPanel7Close.Size = new System.Drawing.Size(80, 28);
-            this.btnPanel7Close.TabIndex = 2;
-            this.btnPanel7Close.Text = "Close";
-            this.btnPanel7Close.Click += new System.EventHandler(this.btnPanel7Close_Click);
+            this.btnHistoryClose.Location = new System.Drawing.Point(900, 32);
+            this.btnHistoryClose.Name = "btnHistoryClose";
+            this.btnHistoryClose.Size = new System.Drawing.Size(80, 28);
+            this.btnHistoryClose.TabIndex = 2;
+            this.btnHistoryClose.Text = "Close";
+            this.btnHistoryClose.Click += new System.EventHandler(this.btnHistoryClose_Click);
             // 
             // tblHistory
             // 
@@ -800,7 +800,7 @@ namespace MessagingApp
             // 
             this.pnlCountry.BackColor = System.Drawing.Color.WhiteSmoke;
             this.pnlCountry.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.pnlCountry.Controls.Add(this.pictureBox2);
+            this.pnlCountry.Controls.Add(this.picCountryClose);
             this.pnlCountry.Controls.Add(this.txtCountryCode);
             this.pnlCountry.Controls.Add(this.txtMobileNoDigit);
             this.pnlCountry.Controls.Add(this.btnCountryCodeEnter);
@@ -809,14 +809,14 @@ namespace MessagingApp
             this.pnlCountry.Size = new System.Drawing.Size(300, 130);
             this.pnlCountry.TabIndex = 4;
             // 
-            // pictureBox2
+            // picCountryClose
             // 
-            this.pictureBox2.Cursor = System.Windows.Forms.Cursors.Hand;
-            this.pictureBox2.Location = new System.Drawing.Point(272, 4);
-            this.pictureBox2.Name = "pictureBox2";
-            this.pictureBox2.Size = new System.Drawing.Size(20, 20);
-            this.pictureBox2.TabStop = false;
-            this.pictureBox2.Click += new System.EventHandler(this.pictureBox2_Click);
+            this.picCountryClose.Cursor = System.Windows.Forms.Cursors.Hand;
+            this.picCountryClose.Location = new System.Drawing.Point(272, 4);
+            this.picCountryClose.Name = "picCountryClose";
+            this.picCountryClose.Size = new System.Drawing.Size(20, 20);
+            this.picCountryClose.TabStop = false;
+            this.picCountryClose.Click += new System.EventHandler(this.picCountryClose_Click);
             // 
             // txtCountryCode
             // 
@@ -865,9 +865,9 @@ namespace MessagingApp
             this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
             this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
             this.ClientSize = new System.Drawing.Size(1000, 640);
-            this.Controls.Add(this.panel1);
-            this.Controls.Add(this.panel3);
-            this.Controls.Add(this.panel7);
+            this.Controls.Add(this.pnlMain);
+            this.Controls.Add(this.pnlStatus);
+            this.Controls.Add(this.pnlHistory);
             this.Controls.Add(this.pnlCountry);
             this.Controls.Add(this.panelProgress);
             this.Controls.Add(this.menuStrip1);
@@ -878,14 +878,14 @@ namespace MessagingApp
             this.Load += new System.EventHandler(this.frmMessage_Load);
             this.menuStrip1.ResumeLayout(false);
             this.menuStrip1.PerformLayout();
-            this.panel1.ResumeLayout(false);
-            this.panel1.PerformLayout();
+            this.pnlMain.ResumeLayout(false);
+            this.pnlMain.PerformLayout();
             ((System.ComponentModel.ISupportInitialize)(this.dgvCustomers)).EndInit();
             ((System.ComponentModel.ISupportInitialize)(this.dgvMessageHistory)).EndInit();
-            this.panel3.ResumeLayout(false);
+            this.pnlStatus.ResumeLayout(false);
             ((System.ComponentModel.ISupportInitialize)(this.dgvStatus)).EndInit();
-            this.panel7.ResumeLayout(false);
-            this.panel7.PerformLayout();
+            this.pnlHistory.ResumeLayout(false);
+            this.pnlHistory.PerformLayout();
             this.menuStrip2.ResumeLayout(false);
             this.menuStrip2.PerformLayout();
             this.tblHistory.ResumeLayout(false);
@@ -894,7 +894,7 @@ namespace MessagingApp
             this.tblResent.ResumeLayout(false);
             this.pnlCountry.ResumeLayout(false);
             this.pnlCountry.PerformLayout();
-            ((System.ComponentModel.ISupportInitialize)(this.pictureBox2)).EndInit();
+            ((System.ComponentModel.ISupportInitialize)(this.picCountryClose)).EndInit();
             this.panelProgress.ResumeLayout(false);
             this.ResumeLayout(false);
             this.PerformLayout();
@@ -906,15 +906,15 @@ namespace MessagingApp
         private System.Windows.Forms.MenuStrip menuStrip1;
         private System.Windows.Forms.ToolStripMenuItem tmnContacts;
         private System.Windows.Forms.ToolStripMenuItem customerToolStripMenuItem;
-        private System.Windows.Forms.ToolStripMenuItem toolStripMenuItem2;
-        private System.Windows.Forms.ToolStripMenuItem toolStripMenuItem1;
+        private System.Windows.Forms.ToolStripMenuItem supplierToolStripMenuItem;
+        private System.Windows.Forms.ToolStripMenuItem oneTimeCustomerToolStripMenuItem;
         private System.Windows.Forms.ToolStripMenuItem allToolStripMenuItem;
         private System.Windows.Forms.ToolStripMenuItem tmnOutstandingCust;
         private System.Windows.Forms.ToolStripMenuItem tmnEditList;
-        private System.Windows.Forms.ToolStripMenuItem toolStripMenuItem3;
+        private System.Windows.Forms.ToolStripMenuItem countryCodeToolStripMenuItem;
         private System.Windows.Forms.ToolStripMenuItem removeDuplicateToolStripMenuItem;
-        private System.Windows.Forms.Panel panel1;
-        private System.Windows.Forms.Label label5;
+        private System.Windows.Forms.Panel pnlMain;
+        private System.Windows.Forms.Label lblNumbersToSend;
         private System.Windows.Forms.DataGridView dgvCustomers;
         private System.Windows.Forms.DataGridViewTextBoxColumn clnCustName;
         private System.Windows.Forms.DataGridViewTextBoxColumn clnMobileNo;
@@ -923,20 +923,20 @@ namespace MessagingApp
         private System.Windows.Forms.Button btnAlldelete;
         private System.Windows.Forms.ComboBox cmbCountryCode;
         private System.Windows.Forms.TextBox txtMobileNo;
-        private Sipaa.Framework.SButton button1;
+        private Sipaa.Framework.SButton btnConnect;
         private System.Windows.Forms.Button btnDisconnect;
         private System.Windows.Forms.CheckBox tglApiMode;
-        private System.Windows.Forms.Label label6;
+        private System.Windows.Forms.Label lblApiMode;
         private System.Windows.Forms.RichTextBox txtMessage;
         private System.Windows.Forms.Button btnBold;
         private System.Windows.Forms.Button btnItalic;
         private System.Windows.Forms.Button btnImoji;
         private System.Windows.Forms.Button btnTxtMessageClear;
         private System.Windows.Forms.Button btnAttachments;
-        private Sipaa.Framework.SButton sButton1;
-        private Sipaa.Framework.SButton sButton2;
+        private Sipaa.Framework.SButton btnPdf;
+        private Sipaa.Framework.SButton btnImageVideo;
         private System.Windows.Forms.Label lblAttachmentPath;
-        private System.Windows.Forms.Button button2;
+        private System.Windows.Forms.Button btnSend;
         private System.Windows.Forms.Label lblExpectedTime;
         private System.Windows.Forms.Button btnMessageHistory;
         private System.Windows.Forms.Button btnClose;
@@ -944,12 +944,12 @@ namespace MessagingApp
         private System.Windows.Forms.DataGridViewTextBoxColumn clnHistoryDate;
         private System.Windows.Forms.DataGridViewTextBoxColumn clnHistoryMessage;
         private System.Windows.Forms.DataGridViewButtonColumn btnHistoryView;
-        private System.Windows.Forms.Panel panel3;
+        private System.Windows.Forms.Panel pnlStatus;
         private System.Windows.Forms.DataGridView dgvStatus;
         private System.Windows.Forms.DataGridViewTextBoxColumn columnCustname;
         private System.Windows.Forms.DataGridViewTextBoxColumn ColumnMobile;
         private System.Windows.Forms.DataGridViewTextBoxColumn ColumnStatus;
-        private System.Windows.Forms.Panel panel7;
+        private System.Windows.Forms.Panel pnlHistory;
         private System.Windows.Forms.MenuStrip menuStrip2;
         private System.Windows.Forms.ToolStripMenuItem LastWeek;
         private System.Windows.Forms.ToolStripMenuItem btnLastMonth;
@@ -967,7 +967,7 @@ namespace MessagingApp
         private System.Windows.Forms.ToolStripMenuItem tmnNovember;
         private System.Windows.Forms.ToolStripMenuItem tmnDecember;
         private System.Windows.Forms.TextBox txtCustSearch;
-        private System.Windows.Forms.Button btnPanel7Close;
+        private System.Windows.Forms.Button btnHistoryClose;
         private System.Windows.Forms.TableLayoutPanel tblHistory;
         private System.Windows.Forms.DataGridView dgvCustdtls;
         private System.Windows.Forms.DataGridViewTextBoxColumn HistoryCustName;
@@ -983,7 +983,7 @@ namespace MessagingApp
         private System.Windows.Forms.TextBox txtCountryCode;
         private System.Windows.Forms.TextBox txtMobileNoDigit;
         private System.Windows.Forms.Button btnCountryCodeEnter;
-        private System.Windows.Forms.PictureBox pictureBox2;
+        private System.Windows.Forms.PictureBox picCountryClose;
         private System.Windows.Forms.Panel panelProgress;
         private System.Windows.Forms.ProgressBar progressBar1;
     }

@@ -184,7 +184,7 @@ namespace MessagingApp
                 }
             }
             // Update the UI
-            label5.Text = "Numbers to Send = " + dgvCustomers.RowCount.ToString();
+            lblNumbersToSend.Text = "Numbers to Send = " + dgvCustomers.RowCount.ToString();
 
             // Inform the user that duplicates were removed
             MessageBox.Show($"Found and Remove {duplicateRemoved} duplicate mobile numbers.");
@@ -254,8 +254,8 @@ namespace MessagingApp
             txtMessage.Text = txtMeassageHistory.Text;
             lblAttachmentPath.Text = lblAttachmentHistoryPath.Text;           
             tblResent.ColumnStyles[2].Width = 0;
-            panel7.SendToBack();
-            label5.Text = "Numbers to Send = " + dgvCustomers.RowCount.ToString();
+            pnlHistory.SendToBack();
+            lblNumbersToSend.Text = "Numbers to Send = " + dgvCustomers.RowCount.ToString();
         }
 
         /// <summary>

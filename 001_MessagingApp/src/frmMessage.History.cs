@@ -14,7 +14,7 @@ namespace MessagingApp
             FetchingData("'customer'");
         }
 
-        private void toolStripMenuItem2_Click(object sender, EventArgs e)
+        private void supplierToolStripMenuItem_Click(object sender, EventArgs e)
         {
             FetchingData("'supplier'");
         }
@@ -66,13 +66,13 @@ namespace MessagingApp
         }
         private void SetApiMode(Color labelColor, string labelText, bool buttonEnabled, Color buttonColor)
         {
-            label6.ForeColor = labelColor;
-            label6.Text = labelText;
+            lblApiMode.ForeColor = labelColor;
+            lblApiMode.Text = labelText;
             // The two connection buttons are usable only while API mode is off, hence the negation
             // of buttonEnabled.
-            button1.Enabled = !buttonEnabled;
-            button1.BorderColor = buttonColor;
-            button1.ForeColor = buttonColor;
+            btnConnect.Enabled = !buttonEnabled;
+            btnConnect.BorderColor = buttonColor;
+            btnConnect.ForeColor = buttonColor;
             btnDisconnect.Enabled = !buttonEnabled;
             btnDisconnect.BackColor = buttonColor;
         }
@@ -97,7 +97,7 @@ namespace MessagingApp
             toolTip1.SetToolTip(this.btnAttachments, "You Can Open All type of Files.");
         }
 
-        private void sButton2_Click(object sender, EventArgs e)
+        private void btnImageVideo_Click(object sender, EventArgs e)
         {
             using OpenFileDialog openFileDialog = new OpenFileDialog();
             openFileDialog.InitialDirectory = "c:\\";
@@ -114,7 +114,7 @@ namespace MessagingApp
             }
         }
 
-        private void sButton1_Click(object sender, EventArgs e)
+        private void btnPdf_Click(object sender, EventArgs e)
         {
 
             using OpenFileDialog openFileDialog = new OpenFileDialog();
@@ -129,7 +129,7 @@ namespace MessagingApp
             }
         }
 
-        private void sButton2_MouseEnter(object sender, EventArgs e)
+        private void btnImageVideo_MouseEnter(object sender, EventArgs e)
         {
             if (toolTip1 == null)
             {
@@ -144,10 +144,10 @@ namespace MessagingApp
                     ReshowDelay = 500
                 };
             }
-            toolTip1.SetToolTip(this.sButton2, "You Can Open Only photos and mp4 Videos. (.png &.jpg &.mp4)");
+            toolTip1.SetToolTip(this.btnImageVideo, "You Can Open Only photos and mp4 Videos. (.png &.jpg &.mp4)");
         }
 
-        private void sButton1_MouseEnter(object sender, EventArgs e)
+        private void btnPdf_MouseEnter(object sender, EventArgs e)
         {
             if (toolTip1 == null)
             {
@@ -162,7 +162,7 @@ namespace MessagingApp
                     ReshowDelay = 500
                 };
             }
-            toolTip1.SetToolTip(this.sButton1, "You Can Open Only 'Pdf' files");
+            toolTip1.SetToolTip(this.btnPdf, "You Can Open Only 'Pdf' files");
         }
 
         private void btnExport_Click(object sender, EventArgs e)
@@ -202,7 +202,7 @@ namespace MessagingApp
                 dgvCustomers.Rows.Clear();
 
                 // Update the label near the DataGridView
-                label5.Text = "Numbers to Send";
+                lblNumbersToSend.Text = "Numbers to Send";
             }
         }
 
@@ -234,7 +234,7 @@ namespace MessagingApp
         private void btnMessageHistory_Click(object sender, EventArgs e)
         {
             LoadCustomerHistory(-7);
-            panel7.BringToFront();
+            pnlHistory.BringToFront();
         }
 
         private void dgvMessageHistory_CellFormatting(object sender, DataGridViewCellFormattingEventArgs e)
@@ -267,9 +267,9 @@ namespace MessagingApp
             }
         }
 
-        private void btnPanel7Close_Click(object sender, EventArgs e)
+        private void btnHistoryClose_Click(object sender, EventArgs e)
         {
-            panel7.SendToBack();
+            pnlHistory.SendToBack();
         }
 
         private clsMessageHistory GetSelectedMessage(int Rowindex)
@@ -320,7 +320,7 @@ namespace MessagingApp
         {
             if (e.ColumnIndex == dgvMessageHistory.Columns["btnHistoryView"].Index && e.RowIndex >= 0)
             {
-                panel7.BringToFront();
+                pnlHistory.BringToFront();
                 // Column 2 of tblResent is kept collapsed in this view.
                 tblResent.ColumnStyles[2].Width = 0;
                 int SuccessCount = 0;
@@ -775,12 +775,12 @@ namespace MessagingApp
             return contactBalances;
         }
 
-        private void toolStripMenuItem3_Click(object sender, EventArgs e)
+        private void countryCodeToolStripMenuItem_Click(object sender, EventArgs e)
         {
             pnlCountry.BringToFront();
         }
 
-        private void pictureBox2_Click(object sender, EventArgs e)
+        private void picCountryClose_Click(object sender, EventArgs e)
         {
             pnlCountry.SendToBack();
         }

@@ -74,7 +74,7 @@ namespace MessagingApp
         /// r = Statusrows++, so the r-th send updates the r-th status row. Statusrows is reset to 0
         /// only at the end of this handler.
         /// </summary>
-        private async void button2_ClickAsync(object sender, EventArgs e)
+        private async void btnSend_ClickAsync(object sender, EventArgs e)
         {
             if (tglApiMode.Checked)
             {
@@ -264,13 +264,13 @@ namespace MessagingApp
                 PendingCount = 0;
                 SuccessCount = 0;
                 // The connection check can wait up to 60 s. On failure the handler stops before
-                // the status grid is touched, and button1 is turned red.
+                // the status grid is touched, and btnConnect is turned red.
                 if (!IsWhatsAppConnected())
                 {
                     MessageBox.Show("WhatsApp Web is not connected. Please scan the QR code to connect.");
-                    button1.BorderColor = Color.Red;
-                    button1.BackColor = Color.White;
-                    button1.ForeColor = Color.Red;
+                    btnConnect.BorderColor = Color.Red;
+                    btnConnect.BackColor = Color.White;
+                    btnConnect.ForeColor = Color.Red;
                     return;
                 }
 
@@ -327,7 +327,7 @@ namespace MessagingApp
 
                 "Summary", MessageBoxButtons.OK, MessageBoxIcon.Information);
             }
-            panel3.SendToBack();
+            pnlStatus.SendToBack();
             // The history entry is built from dgvStatus by cell position: 0 is the name, 1 the
             // mobile number and 2 the status. Those columns must keep that order.
             clsMessageHistory newMessage = new clsMessageHistory
@@ -374,7 +374,7 @@ namespace MessagingApp
             // status row.
             dgvCustomers.Rows.Clear();
             btnAlldelete.BackColor = Color.White;
-            label5.Text = "Numbers to Send";
+            lblNumbersToSend.Text = "Numbers to Send";
             if (dgvCustomers.Columns["clnCurrentBalance"] != null)
             {
                 dgvCustomers.Columns.Remove("clnCurrentBalance");
@@ -439,7 +439,7 @@ namespace MessagingApp
         /// </summary>
         private void TransferContactsToStatusGrid()
         {
-            panel3.BringToFront();
+            pnlStatus.BringToFront();
             dgvStatus.Rows.Clear();
             foreach (DataGridViewRow row in dgvCustomers.Rows)
             {
@@ -617,7 +617,7 @@ namespace MessagingApp
 
                     
                         dgvCustomers.Rows.Clear();
-                        label5.Text = "Numbers to Send ";
+                        lblNumbersToSend.Text = "Numbers to Send ";
                         // Removing the balance column makes a later send use plain, non-personalized
                         // text.
                         if (dgvCustomers.Columns["clnCurrentBalance"] != null)
@@ -631,7 +631,7 @@ namespace MessagingApp
                             // Text is the cell's displayed value, so the number's cell format decides
                             // what is sent.
                             dgvCustomers.Rows.Add(worksheet.Cells[row, 1].Text, worksheet.Cells[row, 2].Text);
-                            label5.Text = "Numbers to Send = " + dgvCustomers.RowCount.ToString();
+                            lblNumbersToSend.Text = "Numbers to Send = " + dgvCustomers.RowCount.ToString();
                         }
                     }
                 }
@@ -692,20 +692,20 @@ namespace MessagingApp
         /// <summary>
         /// Opens WhatsApp Web in Chrome for the QR scan; the send checks the login itself.
         /// </summary>
-        private void button1_Click(object sender, EventArgs e)
+        private void btnConnect_Click(object sender, EventArgs e)
         {
             driver = new ChromeDriver();
             driver.Navigate().GoToUrl(Properties.Settings.Default.WhatsAppWebUrl);
-            button1.ForeColor = Color.Green;
-            button1.BorderColor = Color.Green;
+            btnConnect.ForeColor = Color.Green;
+            btnConnect.BorderColor = Color.Green;
         }
 
         private void btnDisconnect_Click(object sender, EventArgs e)
         {
             driver?.Quit();
-            button1.ForeColor = Color.Red;
-            button1.BackColor = Color.White;
-            button1.BorderColor = Color.Red;
+            btnConnect.ForeColor = Color.Red;
+            btnConnect.BackColor = Color.White;
+            btnConnect.BorderColor = Color.Red;
         }
 
         private void btnDisconnect_MouseHover(object sender, EventArgs e)
@@ -771,7 +771,7 @@ namespace MessagingApp
                             // The grid is cleared only after the query has run, so a failed query
                             // leaves the current list in place.
                             dgvCustomers.Rows.Clear();
-                            label5.Text = "Numbers to Send";
+                            lblNumbersToSend.Text = "Numbers to Send";
 
                             // Drops the balance column so these contacts are sent plain text.
                             if (dgvCustomers.Columns["clnCurrentBalance"] != null)
@@ -782,7 +782,7 @@ namespace MessagingApp
                             foreach (DataRow row in dataTable.Rows)
                             {
                                 dgvCustomers.Rows.Add(row["LName"], row["MobileNo"]);
-                                label5.Text = "Numbers to Send = " + dgvCustomers.RowCount.ToString();
+                                lblNumbersToSend.Text = "Numbers to Send = " + dgvCustomers.RowCount.ToString();
                             }
 
                         }
@@ -835,7 +835,7 @@ namespace MessagingApp
                             }
 
                             dgvCustomers.Rows.Clear();
-                            label5.Text = "Numbers to Send";
+                            lblNumbersToSend.Text = "Numbers to Send";
 
                             if (dgvCustomers.Columns["clnCurrentBalance"] == null)
                             {
@@ -850,7 +850,7 @@ namespace MessagingApp
                             foreach (DataRow row in dataTable.Rows)
                             {
                                 dgvCustomers.Rows.Add(row["LName"], row["MobileNo"], row["CurrentBalance"]);
-                                label5.Text = "Numbers to Send = " + dgvCustomers.RowCount.ToString();
+                                lblNumbersToSend.Text = "Numbers to Send = " + dgvCustomers.RowCount.ToString();
                             }
 
                         }
@@ -888,7 +888,7 @@ namespace MessagingApp
                     }
                 }
                 btnAlldelete.BackColor = Color.White;
-                label5.Text = "Numbers to Send = " + dgvCustomers.RowCount.ToString();
+                lblNumbersToSend.Text = "Numbers to Send = " + dgvCustomers.RowCount.ToString();
             }
             else
             {
@@ -897,7 +897,7 @@ namespace MessagingApp
                 {
                     dgvCustomers.Rows.Clear();
                     txtMessage.Clear();
-                    label5.Text = "Numbers to Send";
+                    lblNumbersToSend.Text = "Numbers to Send";
 
                     if (dgvCustomers.Columns["clnCurrentBalance"] != null)
                     {
@@ -908,7 +908,7 @@ namespace MessagingApp
 
         }
 
-        private void toolStripMenuItem1_Click(object sender, EventArgs e)
+        private void oneTimeCustomerToolStripMenuItem_Click(object sender, EventArgs e)
         {
             // The quotes around each name are stripped in FetchingData before binding.
             FetchingData("'one time customer','onetime customer'");

@@ -59,9 +59,9 @@ INSERT INTO tblledger (LName, MobileNo, GroupName, CurrentBalance) VALUES
                 ui.Invoke("customerToolStripMenuItem_Click");
                 Assert.Equal(new[] { "Asha Traders", "Ravi Stores" }, Ui.Column(ui.Customers, 0));
                 Assert.Equal(new[] { "+919876543210", "+919123456789" }, Ui.Column(ui.Customers, 1));
-                ui.Invoke("toolStripMenuItem2_Click");
+                ui.Invoke("supplierToolStripMenuItem_Click");
                 Assert.Equal(new[] { "Kiran Supplies" }, Ui.Column(ui.Customers, 0));
-                ui.Invoke("toolStripMenuItem1_Click");
+                ui.Invoke("oneTimeCustomerToolStripMenuItem_Click");
                 Assert.Equal(new[] { "Walk-in Meena", "Walk-in Joseph" }, Ui.Column(ui.Customers, 0));
                 ui.Invoke("allToolStripMenuItem_Click");
                 Assert.Equal(new[] { "Asha Traders", "Ravi Stores", "Kiran Supplies", "Walk-in Meena", "Walk-in Joseph" }, Ui.Column(ui.Customers, 0));

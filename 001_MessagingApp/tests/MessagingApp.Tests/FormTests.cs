@@ -143,7 +143,7 @@ namespace MessagingApp.Tests
             using (var ui = new Ui())
             {
                 ui.AddCustomers("A", "9876543210", "B", "98765", "C", "09876543210");
-                ui.Invoke("toolStripMenuItem3_Click");
+                ui.Invoke("countryCodeToolStripMenuItem_Click");
                 ui.Get<TextBox>("txtCountryCode").Text = "+91";
                 ui.Get<TextBox>("txtMobileNoDigit").Text = "10";
                 ui.Invoke("btnCountryCodeEnter_Click");
@@ -220,9 +220,9 @@ namespace MessagingApp.Tests
         {
             using (var ui = new Ui())
             {
-                foreach (string picker in new[] { "sButton1_Click", "sButton2_Click", "btnAttachments_Click" })
+                foreach (string picker in new[] { "btnPdf_Click", "btnImageVideo_Click", "btnAttachments_Click" })
                 {
-                    ui.FileToPick = Path.Combine(folder, picker + (picker == "sButton1_Click" ? ".pdf" : ".jpg"));
+                    ui.FileToPick = Path.Combine(folder, picker + (picker == "btnPdf_Click" ? ".pdf" : ".jpg"));
                     File.WriteAllText(ui.FileToPick, "x");
                     ui.Invoke(picker);
                     Assert.Equal(ui.FileToPick, ui.Get<Label>("lblAttachmentPath").Text);
@@ -243,14 +243,14 @@ namespace MessagingApp.Tests
                 ui.Get<CheckBox>("tglApiMode").Checked = true;
                 Assert.Equal(new[] { "Warning" }, ui.Captions);
                 Assert.False(ui.Get<CheckBox>("tglApiMode").Checked);
-                Assert.Equal("Api Mode Disable", ui.Get<Label>("label6").Text);
+                Assert.Equal("Api Mode Disable", ui.Get<Label>("lblApiMode").Text);
             }
             using (var ui = new Ui("", "", "INST1"))
             {
                 ui.Get<CheckBox>("tglApiMode").Checked = true;
                 Assert.Empty(ui.Captions);
-                Assert.Equal("Api Mode Enable", ui.Get<Label>("label6").Text);
-                Assert.False(ui.Get<Sipaa.Framework.SButton>("button1").Enabled);
+                Assert.Equal("Api Mode Enable", ui.Get<Label>("lblApiMode").Text);
+                Assert.False(ui.Get<Sipaa.Framework.SButton>("btnConnect").Enabled);
             }
         }
 

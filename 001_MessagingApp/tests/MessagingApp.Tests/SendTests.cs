@@ -72,7 +72,7 @@ namespace MessagingApp.Tests
                 ui.Get<CheckBox>("tglApiMode").Checked = true;
                 ui.AddCustomers("Asha", "+919876543210", "Ravi", "919123456789", "Short", "12345");
                 ui.Get<RichTextBox>("txtMessage").Text = "Sale & more";
-                ui.Invoke("button2_ClickAsync");
+                ui.Invoke("btnSend_ClickAsync");
 
                 clsMessageHistory send = LastSend();
                 Assert.Equal("Sale & more", send.Message);
@@ -98,10 +98,10 @@ namespace MessagingApp.Tests
             {
                 try
                 {
-                    ui.Invoke("button1_Click");
+                    ui.Invoke("btnConnect_Click");
                     ui.AddCustomers("Asha", "919876543210", "Ghost", "919000000099", "Ravi", "919123456789");
                     ui.Get<RichTextBox>("txtMessage").Text = "Hello from the shop";
-                    ui.Invoke("button2_ClickAsync");
+                    ui.Invoke("btnSend_ClickAsync");
 
                     clsMessageHistory send = LastSend();
                     Assert.Equal(new[] { "Success", "Not a WhatsApp Number", "Success" }, send.Customers.Select(c => c.Status));
@@ -130,7 +130,7 @@ namespace MessagingApp.Tests
             using (var ui = new Ui())
             {
                 ui.AddCustomers("Asha", "919876543210");
-                ui.Invoke("button2_ClickAsync");
+                ui.Invoke("btnSend_ClickAsync");
                 Assert.Equal(new[] { "Error", "" }, ui.Captions);
                 Assert.Equal(new[] { "919876543210" }, Ui.Column(ui.Customers, 1));
                 Assert.False(File.Exists(historyFile));
