@@ -63,8 +63,8 @@ namespace MessagingApp
             this.ColumnStatus = new System.Windows.Forms.DataGridViewTextBoxColumn();
             this.pnlHistory = new System.Windows.Forms.Panel();
             this.menuStrip2 = new System.Windows.Forms.MenuStrip();
-            this.LastWeek = new System.Windows.Forms.ToolStripMenuItem();
-            this.btnLastMonth = new System.Windows.Forms.ToolStripMenuItem();
+            this.tmnLastWeek = new System.Windows.Forms.ToolStripMenuItem();
+            this.tmnLastMonth = new System.Windows.Forms.ToolStripMenuItem();
             this.tmnMonth = new System.Windows.Forms.ToolStripMenuItem();
             this.tmnJan = new System.Windows.Forms.ToolStripMenuItem();
             this.tmnfeb = new System.Windows.Forms.ToolStripMenuItem();
@@ -562,25 +562,25 @@ namespace MessagingApp
             // menuStrip2
             // 
             this.menuStrip2.Items.AddRange(new System.Windows.Forms.ToolStripItem[] {
-            this.LastWeek,
-            this.btnLastMonth,
+            this.tmnLastWeek,
+            this.tmnLastMonth,
             this.tmnMonth});
             this.menuStrip2.Location = new System.Drawing.Point(0, 0);
             this.menuStrip2.Name = "menuStrip2";
             this.menuStrip2.Size = new System.Drawing.Size(1000, 24);
             this.menuStrip2.TabIndex = 0;
             // 
-            // LastWeek
+            // tmnLastWeek
             // 
-            this.LastWeek.Name = "LastWeek";
-            this.LastWeek.Text = "Last Week";
-            this.LastWeek.Click += new System.EventHandler(this.LastWeek_Click);
+            this.tmnLastWeek.Name = "tmnLastWeek";
+            this.tmnLastWeek.Text = "Last Week";
+            this.tmnLastWeek.Click += new System.EventHandler(this.tmnLastWeek_Click);
             // 
-            // btnLastMonth
+            // tmnLastMonth
             // 
-            this.btnLastMonth.Name = "btnLastMonth";
-            this.btnLastMonth.Text = "Last Month";
-            this.btnLastMonth.Click += new System.EventHandler(this.btnLastMonth_Click);
+            this.tmnLastMonth.Name = "tmnLastMonth";
+            this.tmnLastMonth.Text = "Last Month";
+            this.tmnLastMonth.Click += new System.EventHandler(this.tmnLastMonth_Click);
             // 
             // tmnMonth
             // 
@@ -951,8 +951,8 @@ namespace MessagingApp
         private System.Windows.Forms.DataGridViewTextBoxColumn ColumnStatus;
         private System.Windows.Forms.Panel pnlHistory;
         private System.Windows.Forms.MenuStrip menuStrip2;
-        private System.Windows.Forms.ToolStripMenuItem LastWeek;
-        private System.Windows.Forms.ToolStripMenuItem btnLastMonth;
+        private System.Windows.Forms.ToolStripMenuItem tmnLastWeek;
+        private System.Windows.Forms.ToolStripMenuItem tmnLastMonth;
         private System.Windows.Forms.ToolStripMenuItem tmnMonth;
         private System.Windows.Forms.ToolStripMenuItem tmnJan;
         private System.Windows.Forms.ToolStripMenuItem tmnfeb;

@@ -483,13 +483,12 @@ namespace MessagingApp
                 dgvCustdtls.Rows.Add(message.Date, message.Message);
             }
         }
-        //LastWeek
-        private void LastWeek_Click(object sender, EventArgs e)
+        private void tmnLastWeek_Click(object sender, EventArgs e)
         {
             LoadCustomerHistory(-7);
         }
 
-        private void btnLastMonth_Click(object sender, EventArgs e)
+        private void tmnLastMonth_Click(object sender, EventArgs e)
         {
             LoadCustomerHistory(-30);
         }

@@ -281,7 +281,7 @@ namespace MessagingApp.Tests
 
                 ui.Invoke("btnMessageHistory_Click");
                 Assert.Equal(new[] { "Today", "This week" }, Ui.Column(details, 1));
-                ui.Invoke("btnLastMonth_Click");
+                ui.Invoke("tmnLastMonth_Click");
                 Assert.Equal(new[] { "Today", "This week", "This month" }, Ui.Column(details, 1));
                 ui.Invoke("dgvCustdtls_CellContentClick", new DataGridViewCellEventArgs(details.Columns["btnCustHistView"].Index, 1));
                 Assert.Equal(new[] { "Asha" }, Ui.Column(details, 0));
